@@ -1,0 +1,52 @@
+''' <summary>
+''' J2: frmDatenquelleNeu builds the Access SQL of a selection and of its excluded recipients and
+''' stores both in TSerienbrief; clsDatasource runs the stored selection.
+''' </summary>
+Public Class DatenquelleNeuTests
+
+    ''' <summary>Runs the wizard through its seven pages and saves; returns the new SbID.</summary>
+    Friend Shared Function NewSource(ByVal db As String, ByVal name As String, ByVal setup As Action(Of frmDatenquelleNeu), ByVal ParamArray more() As Action(Of Form)) As Integer
+        Using frm As New frmDatenquelleNeu
+            frm.AccessDatabase = db
+            frm.Mailingart = "SE"
+            Dim steps As New List(Of Action(Of Form)) From {
+                Sub(w)
+                    setup(frm)
+                    For i As Integer = 1 To 6
+                        frm.btnWeiter.PerformClick()
+                    Next
+                    frm.tboDatenquelleName.Text = name
+                    frm.btnSpeichern.PerformClick()
+                End Sub}
+            steps.AddRange(more)
+            Drive(Sub() frm.ShowDialog(), steps.ToArray())
+        End Using
+        Return CInt(Query(db, "SELECT MAX(SbID) FROM TSerienbrief WHERE SbBezeichnung='" & name & "'").Rows(0)(0))
+    End Function
+
+    Friend Shared Function Recipients(ByVal db As String, ByVal id As Integer) As DataTable
+        Dim datasource As New clsDatasource(db) With {.SerienbriefID = id}
+        Return datasource.GetRecords()
+    End Function
+
+    Private Shared Function Column(ByVal table As DataTable, ByVal name As String) As String()
+        Return table.Rows.Cast(Of DataRow).Select(Function(r) r(name).ToString()).ToArray()
+    End Function
+
+    Private Shared Sub SelectItems(ByVal list As ListBox, ByVal ParamArray texts() As String)
+        For i As Integer = 0 To list.Items.Count - 1
+            If texts.Contains(list.GetItemText(list.Items(i))) Then list.SetSelected(i, True)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub BusinessRecipientsWithSalutationBySurname()
+        Dim db As String = NewDatabase()
+        Dim id As Integer = NewSource(db, "Alle Kunden", Sub(f) f.rbtSortNachname.Checked = True)
+        Dim dt As DataTable = Recipients(db, id)
+        Assert.Equal({"Fischer jun.", "Müller", "Schmidt", "Wagner", "Wagner", "Weber"}, Column(dt, "NAchname"))
+        Assert.Equal({"k.fischer@beispiel", "peter.mueller@muster-gmbh.de", "anna.schmidt@muster-gmbh.de", "office@rosen-ohg.at", "office@rosen-ohg.at", "julia.weber@beispiel-ag.de"}, Column(dt, "Email"))
+        Assert.Equal({"Sehr geehrter Herr Fischer", "Sehr geehrter Herr Direktor Müller", "Sehr geehrte Frau Dr. Schmidt", "Sehr geehrte Frau Wagner", "Sehr geehrter Herr Wagner", "Sehr geehrte Frau Professor Weber"}, Column(dt, "Grussformel"))
+    End Sub
+
+End Class
