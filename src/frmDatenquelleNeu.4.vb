@@ -127,7 +127,9 @@ Partial Public Class frmDatenquelleNeu
             " IIf(InStr([KPTitel],'Dr.')>0,'Dr. ')) AS Titel , ")
 
         ElseIf rbtErgaenzungVorname.Checked Then
-            strSel.Append(" & ' ' & KPVorname AS Grussformel, ")
+            ' The parenthesis closes the outer IIF opened for the neutral greeting, as in the
+            ' branch above.
+            strSel.Append(" & ' ' & KPVorname) AS Grussformel, ")
         End If
 
         ' The partner greeting column is included only when it is requested.

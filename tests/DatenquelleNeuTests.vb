@@ -49,4 +49,50 @@ Public Class DatenquelleNeuTests
         Assert.Equal({"Sehr geehrter Herr Fischer", "Sehr geehrter Herr Direktor Müller", "Sehr geehrte Frau Dr. Schmidt", "Sehr geehrte Frau Wagner", "Sehr geehrter Herr Wagner", "Sehr geehrte Frau Professor Weber"}, Column(dt, "Grussformel"))
     End Sub
 
+    <Fact>
+    Public Sub PersonalRecipientsOfCategoriesAndCountryWithSalutationByFirstName()
+        Dim db As String = NewDatabase()
+        ' Address category Kunden or person category Newsletter, in Österreich or Deutschland.
+        Dim id As Integer = NewSource(db, "Newsletter", Sub(f)
+                                                            f.rbtPersoenlich.Checked = True
+                                                            f.rbtErgaenzungVorname.Checked = True
+                                                            f.rbtSortNachname.Checked = True
+                                                            SelectItems(f.lboAdressenkategorien, "Partner")
+                                                            SelectItems(f.lboPersonenkategorien, "Newsletter")
+                                                            SelectItems(f.lboLaender, "Österreich", "Deutschland")
+                                                        End Sub)
+        Dim dt As DataTable = Recipients(db, id)
+        Assert.Equal({"Müller", "Schmidt", "Wagner", "Wagner"}, Column(dt, "NAchname"))
+        Assert.Equal({"Sehr geehrter Herr Peter", "Sehr geehrte Frau Anna", "Sehr geehrte Frau Sabine", "Sehr geehrter Herr Stefan"}, Column(dt, "Grussformel"))
+        Assert.Equal({"Herrn", "Frau", "Frau", "Herrn"}, Column(dt, "Empfänger_1"))
+    End Sub
+
+    <Fact>
+    Public Sub PrivateRecipientsInPostcodeRange()
+        Dim db As String = NewDatabase()
+        Dim id As Integer = NewSource(db, "Privat", Sub(f)
+                                                        f.rbtPrivat.Checked = True
+                                                        f.rbtSortLandPLZ.Checked = True
+                                                        f.tboVonPLZ.Text = "10000"
+                                                        f.tboBisPLZ.Text = "20999"
+                                                    End Sub)
+        Dim dt As DataTable = Recipients(db, id)
+        Assert.Equal({"anna@schmidt-privat.de", "eva.neumann@mail.example"}, Column(dt, "Email"))
+        Assert.Equal({"Sehr geehrte Frau Dr. Schmidt", "Sehr geehrte Frau Neumann"}, Column(dt, "Grussformel"))
+    End Sub
+
+    <Fact>
+    Public Sub CompaniesOfSectorInTownWithNeutralSalutation()
+        Dim db As String = NewDatabase()
+        Dim id As Integer = NewSource(db, "Handel in Wien", Sub(f)
+                                                                f.rbtFirma.Checked = True
+                                                                SelectItems(f.lboBranchen, "Handel")
+                                                                f.tboOrt.Text = "Wien"
+                                                            End Sub)
+        Dim dt As DataTable = Recipients(db, id)
+        Assert.Equal({"Rosen OHG"}, Column(dt, "Empfänger_1"))
+        Assert.Equal({"vertrieb@rosen-ohg.at"}, Column(dt, "Email"))
+        Assert.Equal({"Sehr geehrte Damen und Herren"}, Column(dt, "Grussformel"))
+    End Sub
+
 End Class
