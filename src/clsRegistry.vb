@@ -42,7 +42,8 @@ Public Class clsRegistry
 
     ''' <summary>
     ''' Returns Nothing when the subkey does not exist or opening it fails. An existing subkey
-    ''' without values gives an empty array.
+    ''' without values gives an empty array. The names are sorted, so Term1 to Term5 of clsMru
+    ''' come in slot order, whatever order the registry keeps them in.
     ''' </summary>
     Public Function GetRegistryValues() As String()
         Dim lPCRegKey As Microsoft.Win32.RegistryKey = Nothing
@@ -54,6 +55,7 @@ Public Class clsRegistry
 
             Else
                 lValues = lPCRegKey.GetValueNames
+                Array.Sort(lValues)
             End If
 
             If lPCRegKey IsNot Nothing Then lPCRegKey.Close()

@@ -1482,6 +1482,8 @@ Public Class frmSerienmail
         Select Case _PageNumber
             Case 1
                 If CheckFile() Then
+                    ' The file that was checked, typed or picked, is the one that is read.
+                    _AccessDatabase = tboDatabase.Text
                     WriteRegistryKey()
                     GetRegistryKeys()
                     PreparePanelDatabase()

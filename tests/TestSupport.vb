@@ -126,10 +126,12 @@ End Module
 ''' </summary>
 Public Module Ui
 
+    Private failure As Exception
+
     Public Sub Drive(ByVal action As Action, ByVal ParamArray steps() As Action(Of Form))
         Dim queue As New Queue(Of Action(Of Form))(steps)
         Dim seen As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim failure As Exception = Nothing
+        failure = Nothing
         Dim started As DateTime = DateTime.Now
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
@@ -170,6 +172,24 @@ Public Module Ui
         End Try
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
         Assert.True(queue.Count = 0, queue.Count & " erwartete Fenster wurden nicht geöffnet.")
+    End Sub
+
+    ''' <summary>Runs a step on a window once the dialog has closed and the code that showed it has returned.</summary>
+    Public Sub After(Of T As Form)(ByVal dialog As Form, ByVal window As T, ByVal action As Action(Of T))
+        Dim timer As New Timer With {.Interval = 20}
+        AddHandler timer.Tick,
+            Sub()
+                If Application.OpenForms.Cast(Of Form).Contains(dialog) Then Return
+                timer.Stop()
+                timer.Dispose()
+                Try
+                    action(window)
+                Catch ex As Exception
+                    failure = If(failure, ex)
+                    window.Close()
+                End Try
+            End Sub
+        timer.Start()
     End Sub
 
     ''' <summary>The text of a message box.</summary>

@@ -1,0 +1,183 @@
+Imports Outlook = Microsoft.Office.Interop.Outlook
+
+''' <summary>
+''' J1 to J4: the Serien-E-Mail wizard, started from the compose window's AddressKit bar.
+''' </summary>
+Public Class SerienEmailTests
+
+    Private Const cBody As String = "%Anredeformel%," & vbCrLf & "wir laden Sie ein."
+
+    Private Shared Sub ClearMru()
+        Dim registry As New clsRegistry
+        For i As Integer = 1 To 5
+            registry.DeleteRegistryValue("Datenbank" & i)
+        Next
+    End Sub
+
+    ''' <summary>Opens the wizard from the bar of a new mail; the first step gets the wizard.</summary>
+    Private Shared Sub Wizard(ByVal first As Action(Of frmSerienmail), ByVal ParamArray more() As Action(Of Form))
+        Dim mail As Outlook.MailItem = Nothing
+        Dim bar = Compose("", "Einladung", cBody, mail)
+        Dim steps As New List(Of Action(Of Form)) From {Sub(w) first(CType(w, frmSerienmail))}
+        steps.AddRange(more)
+        Drive(Sub() Click(bar, "Serien-E-Mail"), steps.ToArray())
+    End Sub
+
+    ''' <summary>Page 1 with the database, page 2 with the data source of that name.</summary>
+    Private Shared Sub ToRecipients(ByVal f As frmSerienmail, ByVal db As String, ByVal datasource As String)
+        f.tboDatabase.Text = db
+        f.b_next.PerformClick()
+        f.lboDatasources.SelectedIndex = f.lboDatasources.FindStringExact(datasource)
+        f.b_next.PerformClick()
+    End Sub
+
+    Private Shared Function Items(ByVal list As ListBox) As String()
+        Return list.Items.Cast(Of Object).Select(Function(i) list.GetItemText(i)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub SendsOneMailPerSelectedRecipientWithItsSalutationThenAReport()
+        Dim db As String = NewDatabase()
+        Dim counts As String() = Nothing
+        Wizard(Sub(f)
+                   ToRecipients(f, db, "Alle Geschäftskontakte")
+                   counts = {f.tboCountRecords2.Text, f.tboErrorRecords.Text, f.tboDuplicates.Text, f.tboSelected2.Text}
+                   f.b_next.PerformClick()
+                   f.chkCopy.Checked = False
+                   f.b_finish.PerformClick()
+               End Sub,
+               Answer("tatsächlich die E-Mails versenden", DialogResult.Yes))
+
+        ' Six recipients, k.fischer@beispiel is invalid, office@rosen-ohg.at comes twice.
+        Assert.Equal({"6", "1", "2", "5"}, counts)
+        Dim mails = SentMails()
+        Assert.Equal({"peter.mueller@muster-gmbh.de", "anna.schmidt@muster-gmbh.de", "office@rosen-ohg.at", "office@rosen-ohg.at", "julia.weber@beispiel-ag.de", "ich@test.example"}, mails.Select(Function(m) m(0)).ToArray())
+        Assert.Equal("Einladung", mails(0)(1))
+        Assert.StartsWith("Sehr geehrter Herr Direktor Müller," & vbLf & "wir laden Sie ein.", mails(0)(2))
+        Assert.StartsWith("Sehr geehrte Frau Professor Weber,", mails(4)(2))
+        Assert.Equal("Versenden von Serien-E-Mails", mails(5)(1))
+        Assert.Contains("Anzahl versandter E-Mails: 5", mails(5)(2))
+        Assert.Empty(Host.Outlook.Session.SentItems.Where(Function(m) m.Subject = "Einladung"))
+    End Sub
+
+    <Fact>
+    Public Sub CancelWhileSendingStopsTheRun()
+        Dim db As String = NewDatabase()
+        Dim wizardForm As frmSerienmail = Nothing
+        Wizard(Sub(f)
+                   wizardForm = f
+                   ToRecipients(f, db, "Alle Geschäftskontakte")
+                   f.b_next.PerformClick()
+                   f.b_finish.PerformClick()
+               End Sub,
+               Sub(w)
+                   ' Abbrechen is clicked while the first mail goes out.
+                   wizardForm.BeginInvoke(New MethodInvoker(Sub() wizardForm.b_cancel.PerformClick()))
+                   w.DialogResult = DialogResult.Yes
+               End Sub,
+               Answer("Sendevorgang tatsächlich abbrechen", DialogResult.Yes))
+
+        Dim mails = SentMails()
+        Assert.Equal(2, mails.Count)
+        Assert.Contains("Abbruch durch Anwender", mails(1)(2))
+    End Sub
+
+    <Fact>
+    Public Sub DatabasePageKeepsRecentlyUsedFilesAndChecksTheChoice()
+        Dim db As String = NewDatabase()
+        Dim other As String = Path.Combine(Folder, "AddressKit_Alt_db.accdb")
+        File.Copy(db, other, True)
+        ClearMru()
+
+        ' Empty, then missing file, then the sample database: each Weiter stores the file.
+        Dim wizardForm As frmSerienmail = Nothing
+        Wizard(Sub(f)
+                   wizardForm = f
+                   f.b_next.PerformClick()
+               End Sub,
+               Sub(w)
+                   Assert.Equal("Wählen Sie bitte zunächst eine AddressKit-Datenbank aus.", MessageText(w))
+                   w.DialogResult = DialogResult.OK
+                   After(w, wizardForm, Sub(f)
+                                         f.tboDatabase.Text = Path.Combine(Folder, "fehlt_db.accdb")
+                                         f.b_next.PerformClick()
+                                     End Sub)
+               End Sub,
+               Sub(w)
+                   Assert.Contains("fehlt_db.accdb existiert nicht.", MessageText(w))
+                   w.DialogResult = DialogResult.OK
+                   After(w, wizardForm, Sub(f)
+                                         f.tboDatabase.Text = other
+                                         f.b_next.PerformClick()
+                                         f.b_1.PerformClick()
+                                         f.tboDatabase.Text = db
+                                         f.b_next.PerformClick()
+                                         f.b_cancel.PerformClick()
+                                     End Sub)
+               End Sub)
+
+        ' The next time the list offers both, newest first; Löschen removes the chosen one.
+        File.Delete(other)
+        Wizard(Sub(f)
+                   wizardForm = f
+                   Assert.Equal({db, other}, Items(f.lboMRU))
+                   f.lboMRU.SelectedIndex = 1
+               End Sub,
+               Sub(w)
+                   Assert.Contains("AddressKit_Alt_db.accdb existiert nicht.  Möchten Sie den Eintrag aus der Liste löschen?", MessageText(w))
+                   w.DialogResult = DialogResult.Yes
+                   After(w, wizardForm, Sub(f)
+                                         Assert.Equal({db}, Items(f.lboMRU))
+                                         f.lboMRU.SelectedIndex = 0
+                                         Assert.Equal(db, f.tboDatabase.Text)
+                                         f.btnDeleteRegistryKey.PerformClick()
+                                         Assert.Empty(Items(f.lboMRU))
+                                         f.b_cancel.PerformClick()
+                                     End Sub)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RecipientsPageFiltersSelectsAndSendsATestMail()
+        Dim db As String = NewDatabase()
+        Dim wizardForm As frmSerienmail = Nothing
+        Wizard(Sub(f)
+                   wizardForm = f
+                   ToRecipients(f, db, "Alle Geschäftskontakte")
+                   f.cboSelection.SelectedIndex = 3
+                   Assert.Equal(2, f.dgvRecipients.RowCount)
+                   f.cboSelection.SelectedIndex = 4
+                   Assert.Equal(1, f.dgvRecipients.RowCount)
+                   f.cboSelection.SelectedIndex = 0
+                   f.btnExcludeAll.PerformClick()
+                   Assert.Equal("0", f.tboSelected2.Text)
+                   f.btnSelectAll.PerformClick()
+                   Assert.Equal("5", f.tboSelected2.Text)
+                   f.btnFilter.PerformClick()
+               End Sub,
+               Sub(w)
+                   Dim filter = CType(w, frmFilterRecords)
+                   filter.tboFrom.Text = "3"
+                   filter.tboTo.Text = "4"
+                   filter.btnOK.PerformClick()
+                   ' Rows 3 and 4 are Schmidt and Sabine Wagner; the test mail goes for Schmidt.
+                   After(w, wizardForm, Sub(f)
+                                         Assert.Equal("2", f.tboSelected2.Text)
+                                         f.dgvRecipients.CurrentCell = f.dgvRecipients.Rows(2).Cells("Email")
+                                         f.btnTestEmail.PerformClick()
+                                     End Sub)
+               End Sub,
+               Sub(w)
+                   Assert.Equal("Die Test-E-Mail wurde versandt.", MessageText(w))
+                   w.DialogResult = DialogResult.OK
+                   After(w, wizardForm, Sub(f) f.b_cancel.PerformClick())
+               End Sub)
+
+        Dim mails = SentMails()
+        Assert.Equal(1, mails.Count)
+        Assert.Equal("ich@test.example", mails(0)(0))
+        Assert.Equal("Test-E-Mail anna.schmidt@muster-gmbh.de: Einladung", mails(0)(1))
+        Assert.StartsWith("Sehr geehrte Frau Dr. Schmidt,", mails(0)(2))
+    End Sub
+
+End Class
