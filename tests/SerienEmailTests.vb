@@ -180,4 +180,73 @@ Public Class SerienEmailTests
         Assert.StartsWith("Sehr geehrte Frau Dr. Schmidt,", mails(0)(2))
     End Sub
 
+    <Fact>
+    Public Sub DatasourcePageAddsReplacesShowsExportsAndDeletesSources()
+        Dim db As String = NewDatabase()
+        Dim wizardForm As frmSerienmail = Nothing
+        Wizard(Sub(f)
+                   wizardForm = f
+                   f.tboDatabase.Text = db
+                   f.b_next.PerformClick()
+                   Assert.Equal({"Alle Geschäftskontakte", "Privatkontakte"}, Items(f.lboDatasources))
+                   f.btnNewDatasource.PerformClick()
+               End Sub,
+               Sub(w)
+                   ' J2 with the name of an existing source, which is offered for replacement.
+                   Dim wizard = CType(w, frmDatenquelleNeu)
+                   wizard.rbtPersoenlich.Checked = True
+                   wizard.tboGrussformelMaennlich.Text = "Lieber Herr"
+                   wizard.btnAnzeigenMusteradresse.PerformClick()
+                   Assert.Contains("Lieber Herr Mustermann", wizard.tboMusterAnredeHerren.Text)
+                   For i As Integer = 1 To 6
+                       wizard.btnWeiter.PerformClick()
+                   Next
+                   wizard.tboDatenquelleName.Text = "Privatkontakte"
+                   wizard.btnSpeichern.PerformClick()
+               End Sub,
+               Sub(w)
+                   Assert.Contains("<Privatkontakte> existiert schon.", MessageText(w))
+                   w.DialogResult = DialogResult.Yes
+                   After(w, wizardForm, Sub(f)
+                                            Assert.Equal({"Alle Geschäftskontakte", "Privatkontakte"}, Items(f.lboDatasources))
+                                            Assert.Equal("PS", Query(db, "SELECT SbAdressenart FROM TSerienbrief WHERE SbBezeichnung='Privatkontakte'").Rows(0)(0))
+                                            f.lboDatasources.SelectedIndex = 0
+                                            f.btnInfoDatasource.PerformClick()
+                                        End Sub)
+               End Sub,
+               Sub(w)
+                   ' J3: included and excluded recipients.
+                   Dim info = CType(w, frmInfoDatasource)
+                   Assert.Equal({"6", "4"}, {info.tboCountRecords.Text, info.tboCountRecordsExclusion.Text})
+                   info.btnOK.PerformClick()
+                   After(w, wizardForm, Sub(f) f.btnExport.PerformClick())
+               End Sub,
+               Sub(w)
+                   ' J4: both lists go to Excel.
+                   CType(w, frmAusgabe).btnExport.PerformClick()
+                   After(w, wizardForm, Sub(f)
+                                            f.lboDatasources.SelectedIndex = 1
+                                            f.btnDeleteDatasource.PerformClick()
+                                        End Sub)
+               End Sub,
+               Sub(w)
+                   Assert.Equal("Möchten Sie die Datenquelle Privatkontakte tatsächlich löschen?", MessageText(w))
+                   w.DialogResult = DialogResult.Yes
+                   After(w, wizardForm, Sub(f)
+                                            Assert.Equal({"Alle Geschäftskontakte"}, Items(f.lboDatasources))
+                                            f.b_cancel.PerformClick()
+                                        End Sub)
+               End Sub)
+
+        Assert.Equal(0, Query(db, "SELECT * FROM TSerienbrief WHERE SbBezeichnung='Privatkontakte'").Rows.Count)
+        Dim included = SheetRows("Berücksichtigt")
+        Assert.Equal(7, included.Count)
+        Assert.Equal({"Firma/Organisation", "Kontaktperson", "PLZ/Ort", "E-Mail", "Anredeformel"}, included(0))
+        Assert.Equal({"Beispiel AG", "Fischer jun., Klaus", "80331 München", "k.fischer@beispiel", "Sehr geehrter Herr Fischer"}, included(1))
+        Dim excluded = SheetRows("Unberücksichtigt")
+        Assert.Equal(5, excluded.Count)
+        Assert.Equal({"Beispiel AG", "Thomas Becker", "80331 München", "", "E-Mail-Adresse fehlt"}, excluded(1))
+        Assert.Equal({"Kontaktperson gesperrt", "Adresse gesperrt"}, {excluded(2)(4), excluded(3)(4)})
+    End Sub
+
 End Class
