@@ -1272,7 +1272,8 @@ Public Class frmSerienmail
 
         _result.AppendLine("AddressKit-Datenbank: " & _AccessDatabase)
 
-        _datasource = _Datasource
+        ' Me names the field, which the local variable of the same name hides.
+        _datasource = Me._Datasource
 
         _result.AppendLine("Datenquelle: " & _datasource)
         _result.AppendLine()

@@ -56,6 +56,7 @@ Public Class SerienEmailTests
         Assert.StartsWith("Sehr geehrter Herr Direktor Müller," & vbLf & "wir laden Sie ein.", mails(0)(2))
         Assert.StartsWith("Sehr geehrte Frau Professor Weber,", mails(4)(2))
         Assert.Equal("Versenden von Serien-E-Mails", mails(5)(1))
+        Assert.Contains("Datenquelle: Alle Geschäftskontakte", mails(5)(2))
         Assert.Contains("Anzahl versandter E-Mails: 5", mails(5)(2))
         Assert.Empty(Host.Outlook.Session.SentItems.Where(Function(m) m.Subject = "Einladung"))
     End Sub
