@@ -95,4 +95,34 @@ Public Class DatenquelleNeuTests
         Assert.Equal({"Sehr geehrte Damen und Herren"}, Column(dt, "Grussformel"))
     End Sub
 
+    <Fact>
+    Public Sub SavingNeedsANameAndAllSalutations()
+        Dim db As String = NewDatabase()
+        Using frm As New frmDatenquelleNeu
+            frm.AccessDatabase = db
+            Drive(Sub() frm.ShowDialog(),
+                  Sub(w)
+                      For i As Integer = 1 To 6
+                          frm.btnWeiter.PerformClick()
+                      Next
+                      frm.btnSpeichern.PerformClick()
+                  End Sub,
+                  Sub(w)
+                      Assert.Equal("Geben Sie bitte zunächst den Namen der neuen Datenquelle an.", MessageText(w))
+                      w.DialogResult = DialogResult.OK
+                      After(w, frm, Sub(f)
+                                        f.tboDatenquelleName.Text = "Ohne Anrede"
+                                        f.tboGrussformelNeutral.Text = ""
+                                        f.btnSpeichern.PerformClick()
+                                    End Sub)
+                  End Sub,
+                  Sub(w)
+                      Assert.Equal("Geben Sie bitte zunächst alle Grußformeln an.", MessageText(w))
+                      w.DialogResult = DialogResult.OK
+                      After(w, frm, Sub(f) f.btnAbbrechen.PerformClick())
+                  End Sub)
+        End Using
+        Assert.Equal(2, Query(db, "SELECT * FROM TSerienbrief").Rows.Count)
+    End Sub
+
 End Class

@@ -250,4 +250,33 @@ Public Class SerienEmailTests
         Assert.Equal({"Kontaktperson gesperrt", "Adresse gesperrt"}, {excluded(2)(4), excluded(3)(4)})
     End Sub
 
+    <Fact>
+    Public Sub NextStopsWithAMessageWhileNothingIsChosen()
+        Dim db As String = NewDatabase()
+        Dim wizardForm As frmSerienmail = Nothing
+        Wizard(Sub(f)
+                   wizardForm = f
+                   f.tboDatabase.Text = db
+                   f.b_next.PerformClick()
+                   f.lboDatasources.ClearSelected()
+                   f.b_next.PerformClick()
+               End Sub,
+               Sub(w)
+                   Assert.Equal("Wählen Sie bitte eine Datenquelle aus.", MessageText(w))
+                   w.DialogResult = DialogResult.OK
+                   After(w, wizardForm, Sub(f)
+                                            f.lboDatasources.SelectedIndex = 0
+                                            f.b_next.PerformClick()
+                                            f.btnExcludeAll.PerformClick()
+                                            f.b_next.PerformClick()
+                                        End Sub)
+               End Sub,
+               Sub(w)
+                   Assert.Equal("Es wurden keine Empfänger ausgewählt.", MessageText(w))
+                   w.DialogResult = DialogResult.OK
+                   After(w, wizardForm, Sub(f) f.b_cancel.PerformClick())
+               End Sub)
+        Assert.Empty(SentMails())
+    End Sub
+
 End Class
