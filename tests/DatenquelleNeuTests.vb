@@ -72,6 +72,7 @@ Public Class DatenquelleNeuTests
         Dim db As String = NewDatabase()
         Dim id As Integer = NewSource(db, "Privat", Sub(f)
                                                         f.rbtPrivat.Checked = True
+                                                        f.chkGrussformelPartner.Checked = True
                                                         f.rbtSortLandPLZ.Checked = True
                                                         f.tboVonPLZ.Text = "10000"
                                                         f.tboBisPLZ.Text = "20999"
@@ -79,6 +80,7 @@ Public Class DatenquelleNeuTests
         Dim dt As DataTable = Recipients(db, id)
         Assert.Equal({"anna@schmidt-privat.de", "eva.neumann@mail.example"}, Column(dt, "Email"))
         Assert.Equal({"Sehr geehrte Frau Dr. Schmidt", "Sehr geehrte Frau Neumann"}, Column(dt, "Grussformel"))
+        Assert.Equal({"Lieber Thomas", ""}, Column(dt, "Grussformel_Partner"))
     End Sub
 
     <Fact>

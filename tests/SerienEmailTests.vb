@@ -224,7 +224,9 @@ Public Class SerienEmailTests
                End Sub,
                Sub(w)
                    ' J4: both lists go to Excel.
-                   CType(w, frmAusgabe).btnExport.PerformClick()
+                   Dim ausgabe = CType(w, frmAusgabe)
+                   Assert.Equal({"6", "4"}, {ausgabe.tboCountRecords.Text, ausgabe.tboCountRecordsExclusion.Text})
+                   ausgabe.btnExport.PerformClick()
                    After(w, wizardForm, Sub(f)
                                             f.lboDatasources.SelectedIndex = 1
                                             f.btnDeleteDatasource.PerformClick()

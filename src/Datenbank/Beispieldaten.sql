@@ -24,6 +24,9 @@ INSERT INTO TKontaktperson (KPZähler, KPADRNr, KPGeschlecht, KPTitel, KPVorname
     (9, 3, 'm', NULL, 'Karl', 'Klein', NULL, NULL, 0, NULL, 'k.klein@gesperrt-kg.de', NULL, NULL, NULL, NULL, NULL, 0),
     (10, 5, 'w', NULL, 'Eva', 'Neumann', NULL, NULL, 0, NULL, NULL, 'Gartenweg 2', '20095', 'Hamburg', 'Deutschland', 'eva.neumann@mail.example', 0);
 
+-- A private greeting for Anna Schmidt's partner.
+UPDATE TKontaktperson SET KPPrivatPartnerGruss = 'Lieber Thomas' WHERE KPZähler = 1;
+
 INSERT INTO TAdresseKategorie (AKADRNr, AKKTGNr) VALUES (1, 1), (2, 2), (3, 1), (4, 1), (4, 3);
 INSERT INTO TKontaktpersonSelektion (KSKPZähler, KSSELNr) VALUES (1, 1), (2, 1), (2, 2), (3, 2), (7, 1), (10, 2);
 
