@@ -123,12 +123,6 @@ Namespace System.Management
             _items = items
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _items.Count
-            End Get
-        End Property
-
         Public Function GetEnumerator() As IEnumerator(Of ManagementObject) Implements IEnumerable(Of ManagementObject).GetEnumerator
             Return _items.GetEnumerator()
         End Function

@@ -26,12 +26,6 @@ Namespace Microsoft.Office.Core
             Return bar
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _bars.Count
-            End Get
-        End Property
-
         Public Function GetEnumerator() As IEnumerator(Of CommandBar) Implements IEnumerable(Of CommandBar).GetEnumerator
             Return _bars.GetEnumerator()
         End Function
@@ -64,12 +58,6 @@ Namespace Microsoft.Office.Core
             Return control
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _controls.Count
-            End Get
-        End Property
-
         Public Function GetEnumerator() As IEnumerator(Of CommandBarControl) Implements IEnumerable(Of CommandBarControl).GetEnumerator
             Return _controls.GetEnumerator()
         End Function
@@ -81,8 +69,6 @@ Namespace Microsoft.Office.Core
 
     Public Class CommandBarControl
         Public Property Caption As String
-        Public Property Tag As String
-        Public Property Visible As Boolean = True
 
         ''' <summary>Runs the control's action, as a click does.</summary>
         Public Overridable Sub Execute()

@@ -18,23 +18,14 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Workbooks
         Private Shared _counter As Integer
         Private ReadOnly _app As Application
-        Private ReadOnly _books As New List(Of Workbook)
 
         Friend Sub New(ByVal app As Application)
             _app = app
         End Sub
 
         Public Function Add(Optional ByVal Template As Object = Nothing) As Workbook
-            Dim book As New Workbook("Mappe" & Threading.Interlocked.Increment(_counter), _app.SheetsInNewWorkbook)
-            _books.Add(book)
-            Return book
+            Return New Workbook("Mappe" & Threading.Interlocked.Increment(_counter), _app.SheetsInNewWorkbook)
         End Function
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _books.Count
-            End Get
-        End Property
     End Class
 
     Public Class Workbook

@@ -109,12 +109,6 @@ Namespace Microsoft.Office.Interop.Outlook
 
         Public Event NewInspector As InspectorsEvents_NewInspectorEventHandler
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _open.Count
-            End Get
-        End Property
-
         Friend ReadOnly Property Active As Inspector
             Get
                 Return _open.LastOrDefault()

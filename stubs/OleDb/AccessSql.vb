@@ -192,7 +192,6 @@ Namespace Global.System.Data.OleDb
                     Case "DISTINCTROW" : t = "DISTINCT"
                     Case "TRUE", "YES" : t = "-1"
                     Case "FALSE", "NO" : t = "0"
-                    Case "?" : t = "?"
                     Case Else
                         If t.StartsWith("@") Then t = "?"
                 End Select
