@@ -33,7 +33,7 @@ Namespace Microsoft.Office.Interop.Outlook
     End Enum
 
     ''' <summary>Where sent mails go and who the user is, read from the environment.</summary>
-    Public NotInheritable Class Settings
+    Friend NotInheritable Class Settings
         Private Sub New()
         End Sub
 
@@ -45,6 +45,12 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Shared ReadOnly Property MailFolder As String
             Get
                 Return Value("OUTLOOK_MAIL_FOLDER", Path.Combine(Path.GetTempPath(), "outlook-mail"))
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property Account As String
+            Get
+                Return Value("OUTLOOK_ACCOUNT", Environment.UserName & "@localhost")
             End Get
         End Property
     End Class
@@ -195,7 +201,7 @@ Namespace Microsoft.Office.Interop.Outlook
     Public Class Account
         Public ReadOnly Property SmtpAddress As String
             Get
-                Return Settings.Value("OUTLOOK_ACCOUNT", Environment.UserName & "@localhost")
+                Return Settings.Account
             End Get
         End Property
     End Class
@@ -203,7 +209,7 @@ Namespace Microsoft.Office.Interop.Outlook
     Public Class Store
         Public ReadOnly Property DisplayName As String
             Get
-                Return Settings.Value("OUTLOOK_ACCOUNT", Environment.UserName & "@localhost")
+                Return Settings.Account
             End Get
         End Property
     End Class
