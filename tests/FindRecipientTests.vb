@@ -90,4 +90,16 @@ Public Class FindRecipientTests
         Assert.Equal("chef@test.example", mail.To)
     End Sub
 
+    <Fact>
+    Public Sub WithoutADatabaseCancelledTheSearchCloses()
+        NewDatabase()
+        CreateRegistryKey("Datenbank1", Path.Combine(Folder, "fehlt_db.accdb"))
+        Dim mail As Outlook.MailItem = Nothing
+        Dim bar = Compose("chef@test.example", "Termin", "", mail)
+        Drive(Sub() Click(bar, "Empfänger suchen"),
+              Sub(w) CType(w, frmDatenbank).btnAbbrechen.PerformClick())
+        Assert.Empty(Application.OpenForms.OfType(Of frmFindRecipient))
+        Assert.Equal("chef@test.example", mail.To)
+    End Sub
+
 End Class
