@@ -63,25 +63,26 @@ Public Class frmFindRecipient
     Friend Function Search() As DataTable
         Dim dtHits As New DataTable("Empfänger")
 
-        FillHits(dtHits, enAdressenart.Geschaeftlich, _
-                 "SELECT KPNachname AS Nachname, KPVorname AS Vorname, ADRFirma1 AS Firma, ADROrt AS Ort, KPEmail AS EMail, ? AS Adressenart " & _
-                 "FROM TAdresse INNER JOIN TKontaktperson ON TAdresse.ADRNr = TKontaktperson.KPADRNr WHERE 1=1", _
-                 "ADROrt", If(chkNurMitEmail.Checked, " AND KPEmail IS NOT NULL", ""))
-        FillHits(dtHits, enAdressenart.Privat, _
-                 "SELECT KPNachname AS Nachname, KPVorname AS Vorname, ADRFirma1 AS Firma, KPPrivatOrt AS Ort, KPPrivatEMail AS EMail, ? AS Adressenart " & _
-                 "FROM TAdresse INNER JOIN TKontaktperson ON TAdresse.ADRNr = TKontaktperson.KPADRNr WHERE 1=1", _
-                 "KPPrivatOrt", " AND KPPrivatEMail IS NOT NULL")
-        If tboNachname.TextLength = 0 AndAlso tboVorname.TextLength = 0 Then
-            FillHits(dtHits, enAdressenart.Firma, _
-                     "SELECT NULL AS Nachname, NULL AS Vorname, ADRFirma1 AS Firma, ADROrt AS Ort, ADREMail AS EMail, ? AS Adressenart " & _
-                     "FROM TAdresse WHERE 1=1", _
-                     "ADROrt", If(chkNurMitEmail.Checked, " AND ADREMail IS NOT NULL", ""))
-        End If
+        Using connection As New OleDbConnection(clsFunctions.GetConnectionString(_AccessDatabase))
+            connection.Open()
+            FillHits(connection, dtHits, enAdressenart.Geschaeftlich, _
+                     "SELECT KPNachname AS Nachname, KPVorname AS Vorname, ADRFirma1 AS Firma, ADROrt AS Ort, KPEmail AS EMail, ? AS Adressenart " & _
+                     "FROM TAdresse INNER JOIN TKontaktperson ON TAdresse.ADRNr = TKontaktperson.KPADRNr WHERE 1=1", _
+                     "ADROrt", If(chkNurMitEmail.Checked, " AND KPEmail IS NOT NULL", ""))
+            FillHits(connection, dtHits, enAdressenart.Privat, _
+                     "SELECT KPNachname AS Nachname, KPVorname AS Vorname, ADRFirma1 AS Firma, KPPrivatOrt AS Ort, KPPrivatEMail AS EMail, ? AS Adressenart " & _
+                     "FROM TAdresse INNER JOIN TKontaktperson ON TAdresse.ADRNr = TKontaktperson.KPADRNr WHERE 1=1", _
+                     "KPPrivatOrt", " AND KPPrivatEMail IS NOT NULL")
+            If tboNachname.TextLength = 0 AndAlso tboVorname.TextLength = 0 Then
+                FillHits(connection, dtHits, enAdressenart.Firma, _
+                         "SELECT NULL AS Nachname, NULL AS Vorname, ADRFirma1 AS Firma, ADROrt AS Ort, ADREMail AS EMail, ? AS Adressenart " & _
+                         "FROM TAdresse WHERE 1=1", _
+                         "ADROrt", If(chkNurMitEmail.Checked, " AND ADREMail IS NOT NULL", ""))
+            End If
+        End Using
 
         ' Persons are sorted by their name, addresses by the company's.
-        If Not dtHits.Columns.Contains(_cColumnSortname) Then
-            dtHits.Columns.Add(_cColumnSortname, GetType(String), "ISNULL(Nachname, Firma)")
-        End If
+        dtHits.Columns.Add(_cColumnSortname, GetType(String), "ISNULL(Nachname, Firma)")
 
         Return dtHits
     End Function
@@ -102,7 +103,7 @@ Public Class frmFindRecipient
     ''' <summary>
     ''' Adds a condition with a parameter for each term given; a term matches the start of a name.
     ''' </summary>
-    Private Sub FillHits(ByVal dtHits As DataTable, ByVal Adressenart As enAdressenart, ByVal strSQL As String, _
+    Private Sub FillHits(ByVal connection As OleDbConnection, ByVal dtHits As DataTable, ByVal Adressenart As enAdressenart, ByVal strSQL As String, _
                          ByVal OrtColumn As String, ByVal EmailCondition As String)
         Dim parameters As New clsSearchParameters
         Dim sql As New System.Text.StringBuilder(strSQL)
@@ -117,18 +118,14 @@ Public Class frmFindRecipient
         Next
         sql.Append(EmailCondition)
 
-        Using connection As New OleDbConnection(clsFunctions.GetConnectionString(_AccessDatabase))
-            connection.Open()
-            Using command As New OleDbCommand(sql.ToString, connection)
-                For Each parameter As clsSearchParameter In parameters
-                    command.Parameters.Add(parameter.Parametername, parameter.Datatype, parameter.Size).Value = parameter.Value
-                Next
-                Using dataAdapter As New OleDbDataAdapter
-                    dataAdapter.SelectCommand = command
-                    dataAdapter.Fill(dtHits)
-                End Using
+        Using command As New OleDbCommand(sql.ToString, connection)
+            For Each parameter As clsSearchParameter In parameters
+                command.Parameters.Add(parameter.Parametername, parameter.Datatype, parameter.Size).Value = parameter.Value
+            Next
+            Using dataAdapter As New OleDbDataAdapter
+                dataAdapter.SelectCommand = command
+                dataAdapter.Fill(dtHits)
             End Using
-            connection.Close()
         End Using
     End Sub
 
