@@ -65,17 +65,22 @@ Public Class SerienEmailTests
     Public Sub CancelWhileSendingStopsTheRun()
         Dim db As String = NewDatabase()
         Dim wizardForm As frmSerienmail = Nothing
+        ' Abbrechen is clicked once the progress shows that the first mail went out; the click
+        ' waits for the form's message loop, which runs between two mails.
+        Dim clickCancel As EventHandler = Nothing
+        clickCancel = Sub()
+                          If Not wizardForm.tboHinweise.Text.Contains("Datensatz 1 von") Then Return
+                          RemoveHandler wizardForm.tboHinweise.TextChanged, clickCancel
+                          wizardForm.BeginInvoke(New MethodInvoker(Sub() wizardForm.b_cancel.PerformClick()))
+                      End Sub
         Wizard(Sub(f)
                    wizardForm = f
+                   AddHandler f.tboHinweise.TextChanged, clickCancel
                    ToRecipients(f, db, "Alle Geschäftskontakte")
                    f.b_next.PerformClick()
                    f.b_finish.PerformClick()
                End Sub,
-               Sub(w)
-                   ' Abbrechen is clicked while the first mail goes out.
-                   wizardForm.BeginInvoke(New MethodInvoker(Sub() wizardForm.b_cancel.PerformClick()))
-                   w.DialogResult = DialogResult.Yes
-               End Sub,
+               Answer("tatsächlich die E-Mails versenden", DialogResult.Yes),
                Answer("Sendevorgang tatsächlich abbrechen", DialogResult.Yes))
 
         Dim mails = SentMails()
