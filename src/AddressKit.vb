@@ -138,7 +138,7 @@ Module AddressKit
                     If olMail.BodyFormat = Outlook.OlBodyFormat.olFormatHTML AndAlso olMail.HTMLBody.Contains("Anredeformel") Then
                         .PersonalSalutation = True
                     ElseIf olMail.Body.Contains("[Anredeformel]") Then
-                        .PersonalSalutation = False
+                        .PersonalSalutation = True
                     End If
                 End If
 
@@ -559,7 +559,7 @@ Module AddressKit
         SendTestEmail = True
         ' Anrede einfügen
         RegularExpress = "\[.*Anredeformel.*\]"
-        Suche = Nothing
+        Suche = New Regex(RegularExpress)
 
         Try
             ' Testemail versenden
@@ -567,9 +567,9 @@ Module AddressKit
             olTestMail = CType(olMail.Copy, Outlook.MailItem)
             ' Rich-text mails are also changed through HTMLBody.
             If olMail.BodyFormat = Outlook.OlBodyFormat.olFormatHTML Or olMail.BodyFormat = Outlook.OlBodyFormat.olFormatRichText Then
-                olTestMail.HTMLBody = olMail.HTMLBody.Replace("%Anredeformel%", "Sehr geehrter Empfänger")
+                olTestMail.HTMLBody = Suche.Replace(olMail.HTMLBody.Replace("%Anredeformel%", "Sehr geehrter Empfänger"), "Sehr geehrter Empfänger")
             Else
-                olTestMail.Body = olMail.Body.Replace("%Anredeformel%", "Sehr geehrter Empfänger")
+                olTestMail.Body = Suche.Replace(olMail.Body.Replace("%Anredeformel%", "Sehr geehrter Empfänger"), "Sehr geehrter Empfänger")
             End If
             ' This replaces all recipients of the copy with the single test address.
             olTestMail.To = EMailAddress

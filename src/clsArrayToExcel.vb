@@ -57,11 +57,10 @@ Public Class clsArrayToExcel
 
         With _excApp
 
-            'Variable für die eingestellte Anzahl _
-            'von neuen Tabellenblättern ermitteln
-            CountWorksheets = .SheetsInNewWorkbook
+            'Angeforderte Anzahl von neuen Tabellenblättern einstellen
+            .SheetsInNewWorkbook = CountWorksheets
 
-            'Eingestellte Anzahl von neuen Tabellenblättern und Mappe hinzufügen
+            'Mappe mit der angeforderten Anzahl von Tabellenblättern hinzufügen
             _wb = .Workbooks.Add()
 
             'Eingestellte Anzahl von neuen Tabellenblättern auf _
@@ -277,8 +276,8 @@ Public Class clsArrayToExcel
     End Function
 
     ''' <summary>
-    ''' Returns False when no workbook was added yet. Only the upper end is checked: with 3 sheets,
-    ''' indexes up to 2 pass and 3 fails.
+    ''' Returns False when no workbook was added yet. Sheets count from 1: with 3 sheets, indexes 1
+    ''' to 3 pass.
     ''' </summary>
     Private Function IsIndexWorksheetOK(ByVal IndexWorksheet As Integer) As Boolean
 
@@ -287,7 +286,7 @@ Public Class clsArrayToExcel
         'Existiert das Tabellenblatt
         If Not _wb Is Nothing Then
 
-            If IndexWorksheet > _wb.Worksheets.Count - 1 Then IsIndexWorksheetOK = False
+            If IndexWorksheet < 1 OrElse IndexWorksheet > _wb.Worksheets.Count Then IsIndexWorksheetOK = False
 
         Else
 

@@ -165,12 +165,15 @@ Public Class clsSql
                         End Try
                     End Using
                 Else
+                    lOK = False
                     _ErrorMessage = _cErrorNoSelectCommand
                 End If
             Else
+                lOK = False
                 _ErrorMessage = _cErrorMissingSQLString
             End If
         Else
+            lOK = False
             _ErrorMessage = _cErrorMissingConnectionString
         End If
 

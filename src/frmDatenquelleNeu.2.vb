@@ -261,9 +261,8 @@ Partial Public Class frmDatenquelleNeu
                 Dim res As DialogResult
                 res = clsFunctions.AskUser("Die Datenquelle  <" & tboDatenquelleName.Text & "> existiert schon. " & vbNewLine & "Soll Sie vorher gelöscht werden?")
                 If res = DialogResult.Yes Then
-                    ' The existing data source is deleted here, during validation and before
-                    ' Speichern runs. If the deletion fails, nothing is saved.
-                    ok = DeleteDatenquelle(tboDatenquelleName.Text)
+                    ' SaveDatenquelle deletes the existing data source once the new one is
+                    ' stored, so a failed save keeps it.
                 Else
                     ok = False
                 End If

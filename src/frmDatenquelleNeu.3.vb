@@ -127,10 +127,11 @@ Partial Public Class frmDatenquelleNeu
         End If
 
 
-        ' Only the main query gets this condition; the exclusion query keeps the join without it.
+        ' Both queries get this condition, so the exclusion list keeps to the chosen categories.
         If lboAdressenkategorien.SelectedItems.Count > 0 Then
             strWherePart = GetWhereAdressenkategorien(False)
             strSqlString.Append(strWherePart)
+            strSqlStringAusschluss.Append(strWherePart)
         End If
 
         If tboVonPLZ.TextLength > 0 Or tboBisPLZ.TextLength > 0 Then

@@ -248,17 +248,20 @@ Partial Public Class frmDatenquelleNeu
                 End If
 
 
-                ' The postcode is required only when no range is given. This condition also
-                ' carries the closing parenthesis.
+                ' The postcode is required only when no range is given. This condition, or else
+                ' the range branch, carries the closing parenthesis.
                 If tboVonPLZ.TextLength = 0 AndAlso tboBisPLZ.TextLength = 0 Then
                     strSel.Append("AND  IIf(IsNull([ADRPLZPostfach]),[ADrPlzStraße],[AdrPlzPostfach])  IS NOT NULL) ")
                     strWhere = strWhere & " OR  IIf(IsNull([ADRPLZPostfach]),[ADrPlzStraße],[AdrPlzPostfach])  IS NULL)"
+                Else
+                    strSel.Append(") ")
+                    strWhere = strWhere & ")"
                 End If
 
 
             Case mcSerienfax
                 strSel.Append("AND IIF(IsNull(ADRFirma1), KPPrivatTelefax, IIF(IsNull(KPTelefax),IIF(IsNull(ADRTelefax),   Null, TRIM(ADRVorwahl & ' ' & ADRTelefax)),TRIM(ADRVorwahl) & ' '  & KPTelefax)) IS NOT NULL) ")
-                strWhere = strWhere & " OR  IIf(IsNull([AdrTelefax]),Null,Trim([AdrVorwahl] & ' ' & [AdrTelefax]))  IS  NULL)"
+                strWhere = strWhere & " OR IIF(IsNull(ADRFirma1), KPPrivatTelefax, IIF(IsNull(KPTelefax),IIF(IsNull(ADRTelefax),   Null, TRIM(ADRVorwahl & ' ' & ADRTelefax)),TRIM(ADRVorwahl) & ' '  & KPTelefax)) IS NULL)"
 
             Case mcSerienemail
                 ' Private e-mailings check only the contact's private address.
@@ -584,6 +587,14 @@ Partial Public Class frmDatenquelleNeu
                             cmd.Parameters.AddWithValue("@ErfassungUser", Environment.UserName)
 
                             cmd.ExecuteNonQuery()
+
+                            ' An older data source of the same name, which the user agreed to
+                            ' replace, goes only now that the new one is stored.
+                            Using cmdDelete As New OleDb.OleDbCommand("DELETE FROM TSerienbrief WHERE SbBezeichnung = ? AND SbID < (SELECT MAX(SbID) FROM TSerienbrief WHERE SbBezeichnung = ?)", con)
+                                cmdDelete.Parameters.AddWithValue("?", tboDatenquelleName.Text)
+                                cmdDelete.Parameters.AddWithValue("?", tboDatenquelleName.Text)
+                                cmdDelete.ExecuteNonQuery()
+                            End Using
                         Catch exp As OleDb.OleDbException
                             Successful = False
                             MessageBox.Show(String.Format("Fehler beim Speichern der Datenquelle: {0}", exp.Message), "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)

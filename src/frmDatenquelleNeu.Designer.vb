@@ -1012,7 +1012,7 @@ Partial Class frmDatenquelleNeu
         'tboOrt
         '
         Me.tboOrt.Location = New System.Drawing.Point(248, 384)
-        Me.tboOrt.MaxLength = 6
+        Me.tboOrt.MaxLength = 255
         Me.tboOrt.Name = "tboOrt"
         Me.tboOrt.Size = New System.Drawing.Size(207, 20)
         Me.tboOrt.TabIndex = 9

@@ -1474,6 +1474,8 @@ Public Class frmSerienmail
     Private Sub b_previous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b_previous.Click
         _PageNumber -= 1
         UpdateUI()
+        ' As with the step buttons, later steps are reached again only through Next.
+        DisableButtonsInLeftPanel()
     End Sub
 
     Private Sub b_next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b_next.Click

@@ -29,6 +29,14 @@ Public Class DatenquelleNeuTests
         Return datasource.GetRecords()
     End Function
 
+    ''' <summary>The number of excluded recipients, counted as the Info dialog counts them.</summary>
+    Private Shared Function CountExcluded(ByVal db As String, ByVal id As Integer) As Integer
+        Dim sql As New clsSql With {.AccessDatabase = db}
+        Dim exclusion As String = CStr(Query(db, "SELECT SbSQLAusschluss FROM TSerienbrief WHERE SbID=" & id).Rows(0)(0))
+        Assert.True(sql.GetSingleValue("SELECT COUNT(*) AS Anzahl FROM (" & exclusion & ")", clsSql.enValueType.IntegerValue), sql.ErrorMessage)
+        Return sql.SingleIntegerValue
+    End Function
+
     Private Shared Function Column(ByVal table As DataTable, ByVal name As String) As String()
         Return table.Rows.Cast(Of DataRow).Select(Function(r) r(name).ToString()).ToArray()
     End Function
@@ -95,6 +103,56 @@ Public Class DatenquelleNeuTests
         Assert.Equal({"Rosen OHG"}, Column(dt, "Empfänger_1"))
         Assert.Equal({"vertrieb@rosen-ohg.at"}, Column(dt, "Email"))
         Assert.Equal({"Sehr geehrte Damen und Herren"}, Column(dt, "Grussformel"))
+    End Sub
+
+    <Fact>
+    Public Sub CompaniesOfACategoryExcludeOnlyTheirOwnBlockedAddresses()
+        Dim db As String = NewDatabase()
+        Dim id As Integer = NewSource(db, "Kunden", Sub(f)
+                                                        f.rbtFirma.Checked = True
+                                                        SelectItems(f.lboAdressenkategorien, "Kunden")
+                                                    End Sub)
+        Assert.Equal({"Muster GmbH", "Rosen OHG"}, Column(Recipients(db, id), "Empfänger_1").OrderBy(Function(s) s).ToArray())
+        ' Gesperrt KG; Beispiel AG, a supplier without an e-mail address, is not a customer.
+        Assert.Equal(1, CountExcluded(db, id))
+    End Sub
+
+    <Fact>
+    Public Sub LettersInAPostcodeRangeAndFaxesListTheirExclusionsApart()
+        Dim db As String = NewDatabase()
+        ' Sabine Wagner of Rosen OHG, which has no fax, has one of her own.
+        Execute(db, "UPDATE TKontaktperson SET KPTelefax = '55 66' WHERE KPZähler = 7")
+        Dim letter As Integer = NewSource(db, "Brief Berlin", Sub(f)
+                                                                  f.rbtSerienbrief.Checked = True
+                                                                  f.tboVonPLZ.Text = "10000"
+                                                                  f.tboBisPLZ.Text = "10999"
+                                                                  f.tboOrt.Text = "Berlin"
+                                                              End Sub)
+        Assert.Equal({"anna.schmidt@muster-gmbh.de", "peter.mueller@muster-gmbh.de"}, Column(Recipients(db, letter), "Email").OrderBy(Function(s) s).ToArray())
+        ' Maria Hoffmann is blocked.
+        Assert.Equal(1, CountExcluded(db, letter))
+
+        Dim fax As Integer = NewSource(db, "Fax Wien", Sub(f)
+                                                           f.rbtSerienfax.Checked = True
+                                                           f.tboOrt.Text = "Wien"
+                                                       End Sub)
+        Assert.Equal({"Sabine"}, Column(Recipients(db, fax), "Vorname"))
+        ' Stefan Wagner has no fax.
+        Assert.Equal(1, CountExcluded(db, fax))
+    End Sub
+
+    <Fact>
+    Public Sub AFailedSaveKeepsTheSourceItWasToReplace()
+        Dim db As String = NewDatabase()
+        Execute(db, "CREATE TRIGGER Voll BEFORE INSERT ON TSerienbrief BEGIN SELECT RAISE(ABORT, 'Datenbank voll'); END")
+        NewSource(db, "Privatkontakte", Sub(f) f.rbtPrivat.Checked = True,
+                  Answer("<Privatkontakte> existiert schon.", DialogResult.Yes),
+                  Sub(w)
+                      Assert.Contains("Datenbank voll", MessageText(w))
+                      w.DialogResult = DialogResult.OK
+                      After(w, Application.OpenForms.OfType(Of frmDatenquelleNeu).Single(), Sub(f) f.btnAbbrechen.PerformClick())
+                  End Sub)
+        Assert.Equal(2, Query(db, "SELECT * FROM TSerienbrief WHERE SbBezeichnung='Privatkontakte'").Rows(0)("SbID"))
     End Sub
 
     <Fact>

@@ -176,7 +176,13 @@ Public Class SerienEmailTests
                Sub(w)
                    Assert.Equal("Die Test-E-Mail wurde versandt.", MessageText(w))
                    w.DialogResult = DialogResult.OK
-                   After(w, wizardForm, Sub(f) f.b_cancel.PerformClick())
+                   ' Back on page 1, the later steps wait for Next again.
+                   After(w, wizardForm, Sub(f)
+                                            f.b_previous.PerformClick()
+                                            f.b_previous.PerformClick()
+                                            Assert.False(f.b_2.Enabled OrElse f.b_3.Enabled)
+                                            f.b_cancel.PerformClick()
+                                        End Sub)
                End Sub)
 
         Dim mails = SentMails()
@@ -255,6 +261,35 @@ Public Class SerienEmailTests
         Assert.Equal(5, excluded.Count)
         Assert.Equal({"Beispiel AG", "Thomas Becker", "80331 München", "", "E-Mail-Adresse fehlt"}, excluded(1))
         Assert.Equal({"Kontaktperson gesperrt", "Adresse gesperrt"}, {excluded(2)(4), excluded(3)(4)})
+    End Sub
+
+    <Fact>
+    Public Sub TestMailOfTheModuleFillsTheBracketedPlaceholder()
+        NewDatabase()
+        Dim mail As Outlook.MailItem = Nothing
+        Compose("", "Einladung", "[Anredeformel]," & vbCrLf & "wir laden Sie ein.", mail)
+        Assert.True(AddressKit.SendTestEmail(mail, "ich@test.example"))
+        Assert.StartsWith("Sehr geehrter Empfänger," & vbLf & "wir laden Sie ein.", SentMails().Single()(2))
+    End Sub
+
+    <Fact>
+    Public Sub ExcelWorkbookHasTheRequestedSheetsCountedFromOne()
+        NewDatabase()
+        Dim excel As New clsArrayToExcel
+        excel.AddWorkbook(4)
+        Assert.True(excel.InsertCaption(4, 1, {"Firma"}), excel.ErrorMessage)
+        Assert.False(excel.InsertCaption(5, 1, {"Firma"}))
+        Assert.Equal("Das 5. Tabellenblatt existiert nicht.", excel.ErrorMessage)
+    End Sub
+
+    <Fact>
+    Public Sub ASingleValueNeedsADatabaseAndASelect()
+        Dim sql As New clsSql
+        Assert.False(sql.GetSingleValue("SELECT COUNT(*) FROM TSerienbrief", clsSql.enValueType.IntegerValue))
+        Assert.Equal("Es wurde keine Verbindungszeichenfolge angegeben.", sql.ErrorMessage)
+        sql.AccessDatabase = NewDatabase()
+        Assert.False(sql.GetSingleValue("DELETE FROM TSerienbrief", clsSql.enValueType.IntegerValue))
+        Assert.Equal("Es wurde kein SELECT-Befehl angegeben.", sql.ErrorMessage)
     End Sub
 
     <Fact>
