@@ -36,14 +36,14 @@ Module AddressKit
         Dim value As String = String.Empty
         Dim regKey As Microsoft.Win32.RegistryKey
 
-        ' Every failure, whether a missing key, a missing value or a denied read, ends in the
-        ' empty Catch, so callers only ever receive "".
+        ' A missing key or value reads as "", and a denied read ends in the empty Catch, so
+        ' callers only ever receive "".
         Try
             ' Get the key.
             regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(cRegistryKey)
 
             If Not regKey Is Nothing Then
-                value = (regKey.GetValue(key)).ToString
+                value = (regKey.GetValue(key, "")).ToString
                 If value Is Nothing Then value = ""
             Else
                 value = ""
@@ -83,10 +83,13 @@ Module AddressKit
                     regKeyCompany = regSoftware.CreateSubKey("IT-Service Telnodex")
                 End If
                 regKey = regKeyCompany.CreateSubKey("AddressKit")
+                regKeyCompany.Close()
+                regSoftware.Close()
             End If
 
             ' Save the passed value.
             regKey.SetValue(keyName, keyValue)
+            regKey.Close()
 
             ' This is reached only after SetValue succeeded. Every failure shows a message and
             ' leaves False.

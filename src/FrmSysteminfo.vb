@@ -73,6 +73,8 @@ Public Class frmSysteminfo
             ' A property whose value is Nothing throws here, which ends the whole Load.
             strInfo = strInfo & objItem.Item(sProperty).ToString & "|"
         Next
+        objCollection.Dispose()
+        objSearcher.Dispose()
         ' Drops the trailing "|". With several rows the values stay joined, e.g. "A|B"; with no
         ' rows this is Substring(0, -1) and throws.
         strInfo = strInfo.Substring(0, strInfo.Length - 1)
@@ -89,6 +91,8 @@ Public Class frmSysteminfo
         For Each objItem In objCollection
             strInfo = strInfo & objItem.Item("SystemDrive").ToString & "|"
         Next
+        objCollection.Dispose()
+        objSearcher.Dispose()
         strInfo = strInfo.Substring(0, strInfo.Length - 1)
 
         Return strInfo
@@ -107,6 +111,7 @@ Public Class frmSysteminfo
         My.Computer.Name).AddressList
             ' Link-local IPv6 addresses are skipped; if only those exist, the result is empty.
             If ipAddress.IsIPv6LinkLocal = False Then
+                If result.Length > 0 Then result.Append(", ")
                 result.Append(ipAddress.ToString)
             End If
         Next
@@ -127,7 +132,7 @@ Public Class frmSysteminfo
             result = result.Substring(Len("file:///"))
 
         End If
-        Return result
+        Return IO.Path.GetDirectoryName(result)
     End Function
 
     Private Function GetScreenResolution() As String

@@ -72,8 +72,8 @@ Public Class clsArrayToExcel
     End Sub
 
     ''' <summary>
-    ''' Writes Headers into a single row starting at column 1. Row 0 is taken as row 2 here, but
-    ''' InsertArray and Formatting take it as row 1.
+    ''' Writes Headers into a single row starting at column 1. Row 0 is taken as row 1, as in
+    ''' InsertArray and Formatting.
     ''' </summary>
     Public Function InsertCaption(ByVal IndexWorksheet As Integer, ByVal FirstRow As Integer, ByRef Headers() As String) As Boolean
 
@@ -95,7 +95,7 @@ Public Class clsArrayToExcel
 
             End If
 
-            If FirstRow = 0 Then FirstRow = 2
+            If FirstRow = 0 Then FirstRow = 1
 
 
             Try

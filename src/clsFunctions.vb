@@ -54,6 +54,7 @@ Public Class clsFunctions
                 Try
 
                     If i = 0 Then Tmp = objValue.Value.ToString.Replace(strOldDelimiter, strNewDelimiter)
+                    i += 1
 
                 Catch Exart As Exception
 
@@ -90,6 +91,7 @@ Public Class clsFunctions
                 Try
 
                     If i = 0 Then Tmp = objValue.Value.ToString
+                    i += 1
 
                 Catch ex As Exception
 

@@ -14,7 +14,7 @@ Public Class clsRegistry
 #Region "Functions"
     ''' <summary>
     ''' Returns String.Empty when the subkey or the value is missing, or when reading fails. A
-    ''' missing value makes ToString throw, and the catch below absorbs that.
+    ''' missing value reads as String.Empty, so the key is still closed.
     ''' </summary>
     Public Function GetRegistryValue(ByVal key As String) As String
         Dim lPCRegKey As Microsoft.Win32.RegistryKey = Nothing
@@ -24,7 +24,7 @@ Public Class clsRegistry
             lPCRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey _
                           (Me.SubKey)
             If Not lPCRegKey Is Nothing Then
-                lValue = lPCRegKey.GetValue(key).ToString
+                lValue = lPCRegKey.GetValue(key, String.Empty).ToString
                 If lValue Is Nothing Then
                     lValue = String.Empty
                 End If
@@ -79,7 +79,7 @@ Public Class clsRegistry
             lPCRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey _
                             (Me.SubKey, True)
             If Not lPCRegKey Is Nothing Then
-                lPCRegKey.DeleteValue(key)
+                lPCRegKey.DeleteValue(key, False)
                 lPCRegKey.Close()
             End If
         Catch ex As Exception
@@ -114,10 +114,13 @@ Public Class clsRegistry
                     oSubKey = oRegKey.CreateSubKey("ZalraRen")
                 End If
                 lPCRegKey = oSubKey.CreateSubKey("AddressKit")
+                oSubKey.Close()
+                oRegKey.Close()
             End If
 
             ' Store the value in the required key
             lPCRegKey.SetValue(keyName, keyValue)
+            lPCRegKey.Close()
             ' Success if we get here
             lIsOK = True
 

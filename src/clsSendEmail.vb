@@ -268,7 +268,7 @@ Public Class clsSendEmail
                 End If
             Next
         Catch ex As Exception
-            _ErrorMessage = ex.Message
+            _ErrorMessage = _ErrorMessage & Environment.NewLine & ex.Message
         End Try
     End Sub
 

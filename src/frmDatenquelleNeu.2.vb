@@ -85,8 +85,8 @@ Partial Public Class frmDatenquelleNeu
                                   "Data Source=" & mAccessDatabase
 
         ' Each of the four lists is filled in its own Try block. A failing query shows its message
-        ' and the next list is still loaded. A failure to open the connection is only written to
-        ' the console, and all lists stay empty.
+        ' and the next list is still loaded. A failure to open the connection shows its message,
+        ' and all lists stay empty.
         Using mAccessConnection As New OleDb.OleDbConnection(mAccessConnectionString)
             Try
                 mAccessConnection.Open()
@@ -192,9 +192,9 @@ Partial Public Class frmDatenquelleNeu
                     End Try
                 End Using
             Catch ExDB As OleDb.OleDbException
-                Console.WriteLine("Fehler beim Aufbau der Verbindung zur Datenbank: {0}", ExDB.Message)
+                MessageBox.Show(String.Format("Fehler beim Aufbau der Verbindung zur Datenbank: {0}", ExDB.Message), "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Catch ex As Exception
-                Console.WriteLine(ex.Message)
+                MessageBox.Show(ex.Message, "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 If mAccessConnection.State = ConnectionState.Open Then
                     mAccessConnection.Close()

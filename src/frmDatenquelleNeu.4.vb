@@ -192,7 +192,7 @@ Partial Public Class frmDatenquelleNeu
                 Else
                     strSel.Append(" FROM (TAdresse LEFT JOIN TKontaktperson ON TAdresse.ADRNr = TKontaktperson.KPADRNr) " & _
                     "INNER JOIN TAdresseKategorie ON TAdresse.ADRNr = TAdresseKategorie.AKADRNr ")
-                    strNon_Adressen.Append(" FROM (TAdresse INNER JOIN TKontaktperson ON TAdresse.ADRNr = TKontaktperson.KPADRNr) " & _
+                    strNon_Adressen.Append(" FROM (TAdresse LEFT JOIN TKontaktperson ON TAdresse.ADRNr = TKontaktperson.KPADRNr) " & _
                     "INNER JOIN TAdresseKategorie ON TAdresse.ADRNr = TAdresseKategorie.AKADRNr ")
                 End If
             Else

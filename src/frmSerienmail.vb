@@ -938,10 +938,11 @@ Public Class frmSerienmail
                         ' repeat marks that first row again along with the current row. Duplicates
                         ' are only flagged here and both rows stay included for sending.
                         _row = .Rows(_EmailAddresses(_email))
+                        ' The first row counts once, when its first repeat marks it. An address
+                        ' found twice gives 2, and one found three times gives 3.
+                        If Not CBool(_row.Item(_cColumnDuplikat)) Then _CountDuplicates += 1
                         _row.Item(_cColumnDuplikat) = True
-                        ' Each repeat adds 2. An address found twice gives 2, and one found three
-                        ' times gives 4, because the first row is counted again with every repeat.
-                        _CountDuplicates += 2
+                        _CountDuplicates += 1
                         .Rows(i).Item(_cColumnDuplikat) = True
                     Else
                         _EmailAddresses.Add(_email, i)
