@@ -38,7 +38,7 @@ Public Class clsArrayToExcel
             With _excApp
                 .Visible = True
             End With
-        Catch exArt As Exception
+        Catch ex As Exception
             Throw New Exception(_cErrorExcelNotStartet)
         End Try
 

@@ -56,7 +56,7 @@ Public Class clsFunctions
                     If i = 0 Then Tmp = objValue.Value.ToString.Replace(strOldDelimiter, strNewDelimiter)
                     i += 1
 
-                Catch Exart As Exception
+                Catch ex As Exception
 
                 End Try
             Next objValue

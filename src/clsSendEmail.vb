@@ -160,7 +160,7 @@ Public Class clsSendEmail
     ''' current user's address instead of the recipient.
     ''' </summary>
     Public Sub Send(Optional ByVal TestEmail As Boolean = False)
-        Dim lSendMessage As Integer
+        Dim lCounter As Integer
         Dim lTestReceiver As String = Nothing
         Dim lNewMail As Microsoft.Office.Interop.Outlook.MailItem
         Dim lFilter As String
@@ -191,7 +191,7 @@ Public Class clsSendEmail
                 ' The cancel flag is checked before each row. Mails already sent stay sent, and
                 ' the loop stops with a note appended.
                 If Not pIsSendingCancelled Then
-                    lSendMessage = lSendMessage + 1
+                    lCounter = lCounter + 1
                     _ErrorMessageRow = Nothing
                     _NewHtmlBody = Nothing
 
@@ -232,13 +232,13 @@ Public Class clsSendEmail
                                             .DeleteAfterSubmit = False
                                         End If
                                         .Send()
-                                        If Not TestEmail Then RaiseEvent ItemSend(_drv(_EmailColumn).ToString(), lSendMessage, ldv.Count)
+                                        If Not TestEmail Then RaiseEvent ItemSend(_drv(_EmailColumn).ToString(), lCounter, ldv.Count)
                                     Catch ex As Exception
                                         _ErrorMessageRow = ex.Message
                                     End Try
                                 End With
                             ElseIf Not TestEmail Then
-                                RaiseEvent ItemSend(_drv(_EmailColumn).ToString, lSendMessage, ldv.Count)
+                                RaiseEvent ItemSend(_drv(_EmailColumn).ToString, lCounter, ldv.Count)
                             End If
                         End If
                     Else

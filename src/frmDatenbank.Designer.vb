@@ -22,7 +22,7 @@ Partial Class frmDatenbank
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.ofdIniDatei = New System.Windows.Forms.OpenFileDialog
+        Me.ofdDatenbank = New System.Windows.Forms.OpenFileDialog
         Me.btnOK = New System.Windows.Forms.Button
         Me.btnAbbrechen = New System.Windows.Forms.Button
         Me.lblAccessDatabase = New System.Windows.Forms.Label
@@ -104,7 +104,7 @@ Partial Class frmDatenbank
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents ofdIniDatei As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ofdDatenbank As System.Windows.Forms.OpenFileDialog
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents btnAbbrechen As System.Windows.Forms.Button
     Friend WithEvents lblAccessDatabase As System.Windows.Forms.Label

@@ -17,7 +17,7 @@ Public Class frmDatenbank
 
 #End Region
 
-    Private Sub frmKonfiguration_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDatenbank_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The cursor is reset only when a saved path was loaded.
         If GetDatabase() Then
             With Me.tboAccessDatabase
@@ -100,7 +100,7 @@ Public Class frmDatenbank
     Private Sub btnDatabaseAccess_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDatabaseAccess.Click
         Dim documentpath As String
 
-        With Me.ofdIniDatei
+        With Me.ofdDatenbank
             documentpath = System.IO.Path.GetDirectoryName( _
                                            System.Reflection.Assembly.GetExecutingAssembly.CodeBase)
             .FileName = Nothing
@@ -114,10 +114,10 @@ Public Class frmDatenbank
             .Filter = _cFilterDatabases
         End With
 
-        If ofdIniDatei.ShowDialog() = DialogResult.OK Then
+        If ofdDatenbank.ShowDialog() = DialogResult.OK Then
             With Me
-                _AccessDatabase = Me.ofdIniDatei.FileName
-                _DirectoryDatabase = System.IO.Path.GetDirectoryName(Me.ofdIniDatei.FileName)
+                _AccessDatabase = Me.ofdDatenbank.FileName
+                _DirectoryDatabase = System.IO.Path.GetDirectoryName(Me.ofdDatenbank.FileName)
                 Me.PrepareForm()
             End With
         End If

@@ -37,7 +37,7 @@ Partial Public Class frmDatenquelleNeu
         End If
     End Sub
 
-    Private Sub b_next_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnWeiter.Click
+    Private Sub btnWeiter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnWeiter.Click
         mPage += 1
         ' Advancing enables the bar button of the new page. Zurück does not disable it again, so
         ' pages already visited stay reachable through the bar.
@@ -45,12 +45,12 @@ Partial Public Class frmDatenquelleNeu
         UpdateUI()
     End Sub
 
-    Private Sub b_previous_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnZurueck.Click
+    Private Sub btnZurueck_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnZurueck.Click
         mPage -= 1
         UpdateUI()
     End Sub
 
-    Private Sub b_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles b_1.Click, b_2.Click, b_3.Click, b_4.Click, b_5.Click, b_6.Click, b_7.Click
+    Private Sub b_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles b_1.Click, b_2.Click, b_3.Click, b_4.Click, b_5.Click, b_6.Click, b_7.Click
         'aktuelle Seite ermitteln
         mPage = Integer.Parse(CType(sender, System.Windows.Forms.Control).Name.Substring(2, 1))
         UpdateUI()
@@ -74,22 +74,22 @@ Partial Public Class frmDatenquelleNeu
     End Sub
 
     Private Sub GetData()
-        Dim mAccessConnectionString As String
+        Dim strCon As String
         Dim dtKategorien As DataTable
         Dim dtPersoenlich As DataTable
         Dim dtLaender As DataTable
         Dim dtBranchen As DataTable
         Dim SQL As String
 
-        mAccessConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
+        strCon = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
                                   "Data Source=" & mAccessDatabase
 
         ' Each of the four lists is filled in its own Try block. A failing query shows its message
         ' and the next list is still loaded. A failure to open the connection shows its message,
         ' and all lists stay empty.
-        Using mAccessConnection As New OleDb.OleDbConnection(mAccessConnectionString)
+        Using con As New OleDb.OleDbConnection(strCon)
             Try
-                mAccessConnection.Open()
+                con.Open()
                 'Adresskategorien
                 dtKategorien = New DataTable("Adressenkategorie")
                 dtPersoenlich = New DataTable("Personenkategorie")
@@ -97,9 +97,9 @@ Partial Public Class frmDatenquelleNeu
                 dtBranchen = New DataTable("Branchen")
                 'Kategorien
                 SQL = "SELECT KtgNr, KtgBezeichnung FROM TKatAdresse ORDER BY KTGBezeichnung"
-                Using AcDaKa As New OleDb.OleDbDataAdapter(SQL, mAccessConnection)
+                Using daKategorien As New OleDb.OleDbDataAdapter(SQL, con)
                     Try
-                        AcDaKa.Fill(dtKategorien)
+                        daKategorien.Fill(dtKategorien)
                         ' Binding only happens when rows exist, because SetSelected(0, ...) on an
                         ' empty list would throw ArgumentOutOfRangeException.
                         If dtKategorien.Rows.Count > 0 Then
@@ -124,9 +124,9 @@ Partial Public Class frmDatenquelleNeu
                 End Using
                 'Personenkategorien lesen
                 SQL = "SELECT SelNr, SelBez FROM TSelektion ORDER BY SelBez"
-                Using AcDaPe As New OleDb.OleDbDataAdapter(SQL, mAccessConnection)
+                Using daPersonenkategorien As New OleDb.OleDbDataAdapter(SQL, con)
                     Try
-                        AcDaPe.Fill(dtPersoenlich)
+                        daPersonenkategorien.Fill(dtPersoenlich)
                         If dtPersoenlich.Rows.Count > 0 Then
                             With Me.lboPersonenkategorien
                                 .ValueMember = "SelNr"
@@ -147,9 +147,9 @@ Partial Public Class frmDatenquelleNeu
                 End Using
                 'Länder lesen
                 SQL = "SELECT LdBezeichnung FROM TLand ORDER BY LdBezeichnung"
-                Using AcDaLa As New OleDb.OleDbDataAdapter(SQL, mAccessConnection)
+                Using daLaender As New OleDb.OleDbDataAdapter(SQL, con)
                     Try
-                        AcDaLa.Fill(dtLaender)
+                        daLaender.Fill(dtLaender)
                         If dtLaender.Rows.Count > 0 Then
                             With Me.lboLaender
                                 .ValueMember = "LdNr"
@@ -170,9 +170,9 @@ Partial Public Class frmDatenquelleNeu
                 End Using
                 'Branchen bereitstellen
                 SQL = "SELECT BrnID, BrnBezeichnung FROM TBranche ORDER BY BrnBezeichnung"
-                Using AcDaBr As New OleDb.OleDbDataAdapter(SQL, mAccessConnection)
+                Using daBranchen As New OleDb.OleDbDataAdapter(SQL, con)
                     Try
-                        AcDaBr.Fill(dtBranchen)
+                        daBranchen.Fill(dtBranchen)
                         If dtBranchen.Rows.Count > 0 Then
                             With Me.lboBranchen
                                 .ValueMember = "BrnID"
@@ -196,8 +196,8 @@ Partial Public Class frmDatenquelleNeu
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
-                If mAccessConnection.State = ConnectionState.Open Then
-                    mAccessConnection.Close()
+                If con.State = ConnectionState.Open Then
+                    con.Close()
                 End If
             End Try
         End Using

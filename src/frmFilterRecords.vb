@@ -91,13 +91,13 @@ Public Class frmFilterRecords
   Private Sub ValidateTextboxOnInteger(ByVal tbo As TextBox, ByVal e As CancelEventArgs)
     Dim result As Boolean = True
     Dim transOk As Boolean
-    Dim lngValue As Integer
+    Dim intValue As Integer
 
     ' IsNumeric also accepts text such as "2.5", so Int32.TryParse is still needed to reject
     ' non-integers.
     If tbo.TextLength > 0 AndAlso IsNumeric(tbo.Text) Then
-      transOk = Int32.TryParse(tbo.Text, lngValue)
-      If Not transOk OrElse lngValue < _cFirstRecord OrElse lngValue > _CountRecords Then
+      transOk = Int32.TryParse(tbo.Text, intValue)
+      If Not transOk OrElse intValue < _cFirstRecord OrElse intValue > _CountRecords Then
         result = False
       End If
     Else

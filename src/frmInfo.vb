@@ -22,8 +22,8 @@ Public Class frmInfo
         Try
             ' Link öffnen
             System.Diagnostics.Process.Start(Link)
-        Catch aException As Exception
-            MessageBox.Show(aException.Message, "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -93,10 +93,10 @@ Public Class frmSerienmail
     Private Const _cAnzahlOKTestrun As String = "Anzahl fehlerfreier E-Mails: "
     Private Const _cAnzahlNichtOKTestrun As String = "Anzahl fehlerhafter E-Mails: "
     Private Const _cAskForSending As String = "Möchten Sie nun tatsächlich die E-Mails versenden?"
-    Private Const _cMesssageOutlookOffline As String = "Outlook ist offline geschaltet."
-    Private Const _cMesssageOutlookOnline As String = "Outlook ist online."
-    Private Const _cMesssagePersonalSalutation As String = "Persönliche Anrede der Empfänger."
-    Private Const _cMesssageNoPersonalSalutation As String = "Keine persönliche Anrede der Empfänger, da in der E-Mail-Nachricht der Platzhalter % fehlt."
+    Private Const _cMessageOutlookOffline As String = "Outlook ist offline geschaltet."
+    Private Const _cMessageOutlookOnline As String = "Outlook ist online."
+    Private Const _cMessagePersonalSalutation As String = "Persönliche Anrede der Empfänger."
+    Private Const _cMessageNoPersonalSalutation As String = "Keine persönliche Anrede der Empfänger, da in der E-Mail-Nachricht der Platzhalter % fehlt."
     Private Const _cNoEntrySelected As String = "Markieren Sie zunächst einen Eintrag in der Liste."
     Private Const _cPercent As String = "%"
     Private Const _cColumnNameSerienbrief As String = "SbBezeichnung"
@@ -153,8 +153,6 @@ Public Class frmSerienmail
 
 #Region "Properties (private) - Files and Data"
 
-    ''' <summary>Location of the folder in which the AccessDatabase resides</summary>
-    Private _DirectorAccessFile As String
     ''' <summary>Message Text in case of error (returned by Function)</summary>
     Private _ErrorMessage As String
     Private _Datasources As List(Of String)
@@ -164,6 +162,7 @@ Public Class frmSerienmail
     Private _Datasource As String = Nothing
     Private _SerienbriefID As Integer
     Private _AccessDatabase As String = Nothing
+    ''' <summary>Location of the folder in which the AccessDatabase resides</summary>
     Private _DirectoryAccessFile As String
 #End Region
 
@@ -665,7 +664,7 @@ Public Class frmSerienmail
 
     End Function
 
-    Private Function GetRecipients2(ByVal Datasource As String) As Boolean
+    Private Function GetRecipientsByDatasourceName(ByVal Datasource As String) As Boolean
 
         Dim _result As Boolean = True
         Dim _da As OleDb.OleDbDataAdapter
@@ -1218,15 +1217,15 @@ Public Class frmSerienmail
             If Not _PersonalSalutation Then
                 ' The message text contains a single %, which is replaced by the placeholder name
                 ' shown to the user.
-                _result.AppendLine(_cMesssageNoPersonalSalutation.Replace("%", "%Anredeformel%"))
+                _result.AppendLine(_cMessageNoPersonalSalutation.Replace("%", "%Anredeformel%"))
             Else
-                _result.AppendLine(_cMesssagePersonalSalutation)
+                _result.AppendLine(_cMessagePersonalSalutation)
             End If
 
             If _IsOutlookOffline Then
-                _result.Append(_cMesssageOutlookOffline)
+                _result.Append(_cMessageOutlookOffline)
             Else
-                _result.Append(_cMesssageOutlookOnline)
+                _result.Append(_cMessageOutlookOnline)
             End If
         End With
 
@@ -1807,7 +1806,7 @@ Public Class frmSerienmail
 
     End Sub
 
-    Private Sub dgvEmpfaenger_CellPainting(sender As Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvRecipients.CellPainting
+    Private Sub dgvRecipients_CellPainting(sender As Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvRecipients.CellPainting
         If e.RowIndex >= 0 Then
 
             If dgvRecipients.Rows(e.RowIndex).Cells(_cColumnDuplikat).Value Then
