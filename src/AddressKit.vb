@@ -367,8 +367,7 @@ Module AddressKit
 
     Public Function GetSingleValue(ByVal AccessDatabase As String, ByVal strSQL As String) As Integer
         ' The ACE 12.0 provider must be installed. strSQL is run exactly as passed.
-        Dim ConnectString As String = "Provider=Microsoft.ACE.OLEDB.12.0" & _
-                    ";Data Source=" & AccessDatabase & ";"
+        Dim ConnectString As String = pcConnectionStringAccess & AccessDatabase & ";"
         ' 0 is also the result after any error that was shown, so callers cannot tell it apart
         ' from a real 0.
         GetSingleValue = 0
@@ -402,8 +401,7 @@ Module AddressKit
 
     Public Function GetCountRecordsByDataTable(ByVal AccessDatabase As String, ByVal strSQL As String) As Integer
         Dim dTable As DataTable
-        Dim ConnectString As String = "Provider=Microsoft.ACE.OLEDB.12.0" & _
-                    ";Data Source=" & AccessDatabase & ";"
+        Dim ConnectString As String = pcConnectionStringAccess & AccessDatabase & ";"
 
         Using connection As New OleDb.OleDbConnection(ConnectString)
 
@@ -437,8 +435,7 @@ Module AddressKit
     End Function
 
     Public Function ExecuteSQL(ByVal AccessDatabase As String, ByVal strSQL As String) As Integer
-        Dim ConnectString As String = "Provider=Microsoft.ACE.OLEDB.12.0" & _
-                    ";Data Source=" & AccessDatabase & ";"
+        Dim ConnectString As String = pcConnectionStringAccess & AccessDatabase & ";"
 
         ExecuteSQL = 0
 
@@ -514,11 +511,11 @@ Module AddressKit
             ' DISTINCTROW ADRNr, KPZähler FROM A". Only the four listed codes produce a select
             ' list.
             Select Case Adressenart.ToUpper
-                Case "GS", "PS"
+                Case pcGeschaeftlich, pcPersoenlich
                     CreateSQLStringCountAdresses = "SELECT DISTINCTROW ADRNr, KPZähler "
-                Case "PR"
+                Case pcPrivat
                     CreateSQLStringCountAdresses = "SELECT DISTINCTROW KPZähler "
-                Case "FI"
+                Case pcFirma
                     CreateSQLStringCountAdresses = "SELECT DISTINCTROW ADRNr "
             End Select
             CreateSQLStringCountAdresses = CreateSQLStringCountAdresses & strhelp.Substring(index1)
@@ -570,9 +567,9 @@ Module AddressKit
             olTestMail = CType(olMail.Copy, Outlook.MailItem)
             ' Rich-text mails are also changed through HTMLBody.
             If olMail.BodyFormat = Outlook.OlBodyFormat.olFormatHTML Or olMail.BodyFormat = Outlook.OlBodyFormat.olFormatRichText Then
-                olTestMail.HTMLBody = Suche.Replace(olMail.HTMLBody.Replace("%Anredeformel%", "Sehr geehrter Empfänger"), "Sehr geehrter Empfänger")
+                olTestMail.HTMLBody = Suche.Replace(olMail.HTMLBody.Replace(pcAnredeformel, "Sehr geehrter Empfänger"), "Sehr geehrter Empfänger")
             Else
-                olTestMail.Body = Suche.Replace(olMail.Body.Replace("%Anredeformel%", "Sehr geehrter Empfänger"), "Sehr geehrter Empfänger")
+                olTestMail.Body = Suche.Replace(olMail.Body.Replace(pcAnredeformel, "Sehr geehrter Empfänger"), "Sehr geehrter Empfänger")
             End If
             ' This replaces all recipients of the copy with the single test address.
             olTestMail.To = EMailAddress

@@ -12,7 +12,7 @@ Module Definitions
     Public Const pcFirma As String = "FI"
     Public Const pcPrivat As String = "PR"
     ''' <summary>
-    ''' Must match the literal that GetBodytext replaces in the mail body.
+    ''' The placeholder in the mail body that each recipient's salutation replaces.
     ''' </summary>
     Public Const pcAnredeformel As String = "%Anredeformel%"
 

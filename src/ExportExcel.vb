@@ -199,10 +199,10 @@ Public Class ExportExcel
             If (GetRecipients() > 0) Then
                 Select Case _Adressenart.ToUpper
 
-                    Case "GS", "PS"
+                    Case pcGeschaeftlich, pcPersoenlich
                         _arrCaption = Adressen_GS_PS
 
-                    Case "FI"
+                    Case pcFirma
                         _arrCaption = Adressen_FI
 
                     Case Else
@@ -264,10 +264,10 @@ Public Class ExportExcel
             If (GetExcludedRecipients() > 0) Then
                 Select Case _Adressenart.ToUpper
 
-                    Case "GS", "PS"
+                    Case pcGeschaeftlich, pcPersoenlich
                         _arrCaption = Adressen_GS_PS
 
-                    Case "FI"
+                    Case pcFirma
                         _arrCaption = Adressen_FI
 
                     Case Else
@@ -346,7 +346,7 @@ Public Class ExportExcel
                                 ' Columns is the last index, not the count. 4 gives indices 0 to
                                 ' 4, and 3 gives 0 to 3.
                                 Select Case _Adressenart.ToUpper
-                                    Case "GS", "PS"
+                                    Case pcGeschaeftlich, pcPersoenlich
                                         Columns = 4
                                     Case Else
                                         Columns = 3
@@ -358,11 +358,11 @@ Public Class ExportExcel
                                     dr = dt.Rows(i)
 
                                     'Kontaktperson nur in Grosssendung und Privat (in Firma ist das Herr/Frau Feld nicht ausgefülllt) & nicht bei Fi Filtern.
-                                    If (String.Compare(_Adressenart, "FI", True) <> 0) Then
+                                    If (String.Compare(_Adressenart, pcFirma, True) <> 0) Then
                                         If Not (dr(_cColumnPerson) Is (DBNull.Value)) Then
 
                                             'Bei Privat den Vornamen NAchnamen in erste Spalte
-                                            If (String.Compare(_Adressenart, "PR", True) = 0) Then
+                                            If (String.Compare(_Adressenart, pcPrivat, True) = 0) Then
                                                 _arrValues(i, 0) = dr(_cColumnPerson).ToString
                                             Else
                                                 'Bei Firma und GS Vorname Nachname in zweite Spalte
@@ -383,7 +383,7 @@ Public Class ExportExcel
 
 
                                     'Firma/Organisation nur in Firma und GS in erste Spalte
-                                    If (String.Compare(_Adressenart, "PR", True) <> 0) Then
+                                    If (String.Compare(_Adressenart, pcPrivat, True) <> 0) Then
                                         If Not (dr("Firma") Is (DBNull.Value)) Then
                                             ' For non-PR types the organisation goes in column 0.
                                             ' For GS/PS the contact person is in column 1.
@@ -482,7 +482,7 @@ Public Class ExportExcel
                             If (Rows > 0) Then
 
                                 Select Case _Adressenart.ToUpper
-                                    Case "GS", "PS"
+                                    Case pcGeschaeftlich, pcPersoenlich
                                         Columns = 4
                                     Case Else
                                         Columns = 3
@@ -494,10 +494,10 @@ Public Class ExportExcel
                                     strReason = String.Empty
                                     dr = dt.Rows(i)
                                     'Kontaktperson nur in Grosssendung und Privat (in Firma ist das Herr/Frau Feld nicht ausgefülllt) & nicht bei Fi Filtern.
-                                    If (String.Compare(_Adressenart, "FI", True) <> 0) Then
+                                    If (String.Compare(_Adressenart, pcFirma, True) <> 0) Then
                                         If Not (dr(_cColumnPerson) Is (DBNull.Value)) Then
                                             'Bei Privat den Vornamen NAchnamen in erste Spalte
-                                            If (String.Compare(_Adressenart, "PR", True) = 0) Then
+                                            If (String.Compare(_Adressenart, pcPrivat, True) = 0) Then
                                                 _arrValues(i, 0) = dr(_cColumnPerson).ToString
                                             Else
                                                 'Bei Firma und GS Vorname Nachname in zweite Spalte
@@ -519,7 +519,7 @@ Public Class ExportExcel
                                     End If
 
                                     'Firma/Organisation
-                                    If (String.Compare(_Adressenart, "PR", True) <> 0) Then
+                                    If (String.Compare(_Adressenart, pcPrivat, True) <> 0) Then
                                         If Not (dr("Firma") Is (DBNull.Value)) Then
                                             _arrValues(i, 0) = dr("Firma").ToString
                                         End If

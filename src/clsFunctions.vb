@@ -125,8 +125,7 @@ Public Class clsFunctions
         ' string to open.
         If Filename.Length > 0 Then
 
-            strConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & _
-                                   Filename & ";"
+            strConnectionString = pcConnectionStringAccess & Filename & ";"
 
         End If
 

@@ -20,9 +20,8 @@ Public Class clsInfoOutlook
 
     Public ReadOnly Property ExchangeServerVersion() As String
         Get
-            ' Zero is olNoExchange, so name and version come back as Nothing without an Exchange
-            ' account.
-            If _nsp.ExchangeConnectionMode = 0 Then
+            ' Name and version come back as Nothing without an Exchange account.
+            If _nsp.ExchangeConnectionMode = Outlook.OlExchangeConnectionMode.olNoExchange Then
                 Return Nothing
             Else
                 ExchangeServerVersion = _nsp.ExchangeMailboxServerVersion
@@ -32,7 +31,7 @@ Public Class clsInfoOutlook
 
     Public ReadOnly Property ExchangeServerName() As String
         Get
-            If _nsp.ExchangeConnectionMode = 0 Then
+            If _nsp.ExchangeConnectionMode = Outlook.OlExchangeConnectionMode.olNoExchange Then
                 Return Nothing
             Else
                 ExchangeServerName = _nsp.ExchangeMailboxServerName

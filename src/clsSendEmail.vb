@@ -289,7 +289,7 @@ Public Class clsSendEmail
         Dim lNotNull As String = Nothing
         Dim blnExists As Boolean = True
 
-        lNewBody = Body.Replace("%Anredeformel%", _drv(_SalutationColumn).ToString)
+        lNewBody = Body.Replace(pcAnredeformel, _drv(_SalutationColumn).ToString)
 
         Return lNewBody
     End Function

@@ -106,8 +106,7 @@ Public Class clsSql
     Private Sub BuildConnectionString()
         If Not String.IsNullOrEmpty(_AccessDatabase) Then
             ' Example: "db.accdb" gives "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=db.accdb;".
-            _ConnectionStringAccess = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" _
-                                        & _AccessDatabase & _cSemicolon
+            _ConnectionStringAccess = pcConnectionStringAccess & _AccessDatabase & _cSemicolon
         End If
     End Sub
 

@@ -17,8 +17,7 @@ Partial Public Class frmDatenquelleNeu
         Dim sqlConnection As OleDb.OleDbConnection
         Dim result As Boolean = True
 
-        strConnect = _
-          "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & mAccessDatabase & ";"
+        strConnect = pcConnectionStringAccess & mAccessDatabase & ";"
 
         strQuery = "SELECT COUNT(*) AS Anzahl  " & _
             "FROM TSerienbrief  " & _

@@ -555,7 +555,7 @@ Partial Public Class frmDatenquelleNeu
         Dim Successful As Boolean = True
 
 
-        Dim strCon As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & mAccessDatabase
+        Dim strCon As String = pcConnectionStringAccess & mAccessDatabase
         Dim cmdString As String
 
 

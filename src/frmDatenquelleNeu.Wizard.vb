@@ -81,8 +81,7 @@ Partial Public Class frmDatenquelleNeu
         Dim dtBranchen As DataTable
         Dim SQL As String
 
-        strCon = "Provider=Microsoft.ACE.OLEDB.12.0;" & _
-                                  "Data Source=" & mAccessDatabase
+        strCon = pcConnectionStringAccess & mAccessDatabase
 
         ' Each of the four lists is filled in its own Try block. A failing query shows its message
         ' and the next list is still loaded. A failure to open the connection shows its message,

@@ -36,7 +36,7 @@ Public Class frmInfo
     End Sub
 
     Private Sub frmInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Overwrites the designer text; the version number is kept only here.
-        lblVersion.Text = "AddressKit Vers. 3.63"
+        ' Overwrites the designer text with the version of Definitions.
+        lblVersion.Text = pcApplication & " Vers. " & pcVersion
     End Sub
 End Class

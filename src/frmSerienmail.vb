@@ -668,7 +668,7 @@ Public Class frmSerienmail
 
         Dim _result As Boolean = True
         Dim _da As OleDb.OleDbDataAdapter
-        Dim _connectionstring As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & _AccessDatabase & ";"
+        Dim _connectionstring As String = pcConnectionStringAccess & _AccessDatabase & ";"
         Dim _sqlString As String
         Dim _reader As OleDb.OleDbDataReader
         Dim _columnnames() As String = {"Firma", "Kontaktperson", "Person", "Ort", "ADROrt", _cEmailColumn, _cColumnNameSalutation, _cColumnVersenden}
@@ -1217,7 +1217,7 @@ Public Class frmSerienmail
             If Not _PersonalSalutation Then
                 ' The message text contains a single %, which is replaced by the placeholder name
                 ' shown to the user.
-                _result.AppendLine(_cMessageNoPersonalSalutation.Replace("%", "%Anredeformel%"))
+                _result.AppendLine(_cMessageNoPersonalSalutation.Replace(_cPercent, pcAnredeformel))
             Else
                 _result.AppendLine(_cMessagePersonalSalutation)
             End If
@@ -1332,7 +1332,7 @@ Public Class frmSerienmail
 
         ' The search in the HTML body is case-insensitive. Without the placeholder, the mails go
         ' out without a personal salutation.
-        If _Mail IsNot Nothing AndAlso _Mail.HTMLBody.IndexOf("%Anredeformel%", StringComparison.CurrentCultureIgnoreCase) >= 0 Then
+        If _Mail IsNot Nothing AndAlso _Mail.HTMLBody.IndexOf(pcAnredeformel, StringComparison.CurrentCultureIgnoreCase) >= 0 Then
             _result = True
         End If
 
