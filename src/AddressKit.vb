@@ -448,7 +448,7 @@ Module AddressKit
                     Try
                         ' The result is the number of affected rows. On an error it stays 0, the
                         ' same as for a statement that changed nothing.
-                        ExecuteSQL = CInt(command.ExecuteNonQuery)
+                        ExecuteSQL = command.ExecuteNonQuery
                     Catch Ex As OleDbException
                         MessageBox.Show(Ex.Message, "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Catch Ex As Exception
@@ -530,11 +530,8 @@ Module AddressKit
     Public Function GetEmailAddress() As String
         Dim olAccount As Outlook.Account = Nothing
         Dim olNamespace As Outlook.NameSpace = Nothing
-        Dim EmailAddress As String
 
         GetEmailAddress = ""
-        olAccount = Nothing
-        olNamespace = Nothing
 
         Try
             olNamespace = Globals.ThisAddIn.Application.Session

@@ -318,13 +318,10 @@ Public Class ExportExcel
         Columns As Integer
         Dim dr As DataRow
         Dim dt As DataTable
-        Dim bOpen, bFill As Boolean
         Dim strConnectionString As String = clsFunctions.GetConnectionString(_AccessDatabase)
 
         'Initialisieren
         Columns = 0
-        bOpen = False
-        bFill = True
         dt = New DataTable
 
 
@@ -407,14 +404,12 @@ Public Class ExportExcel
 
                         Catch ex As OleDb.OleDbException
 
-                            bFill = False
                             ' This plain Exception is caught by the outer Catch ex As Exception
                             ' below and rethrown with the same message, so the read-error text
                             ' reaches the caller.
                             Throw New Exception(_cErrorReadRecipients + Environment.NewLine + ex.Message)
 
                         Catch ex As Exception
-                            bFill = False
                             Throw New Exception(ex.Message)
                         End Try
                     End Using
@@ -424,12 +419,10 @@ Public Class ExportExcel
                 cx.Close()
 
             Catch ex As OleDb.OleDbException
-                bFill = False
                 ' Only OleDb errors raised outside the inner block reach here, such as the failure
                 ' of cx.Open.
                 Throw New Exception(_cErrorConnection + Environment.NewLine)
             Catch ex As Exception
-                bFill = False
                 Throw New Exception(ex.Message)
             End Try
 
@@ -453,15 +446,12 @@ Public Class ExportExcel
         Dim dr As DataRow
         Dim dt As DataTable
         Dim strReason As String
-        Dim bOpen, bFill As Boolean
 
 
         Dim strConnectionString As String = clsFunctions.GetConnectionString(_AccessDatabase)
 
         'Initialisieren
         Columns = 0
-        bOpen = False
-        bFill = True
         dt = New DataTable
         ' strReason is reset for every row, so reasons from one recipient never carry over to the
         ' next.
@@ -549,11 +539,9 @@ Public Class ExportExcel
 
                         Catch ex As OleDb.OleDbException
 
-                            bFill = False
                             Throw New Exception(_cErrorReadRecipients + Environment.NewLine + ex.Message)
 
                         Catch ex As Exception
-                            bFill = False
                             Throw New Exception(ex.Message)
                         End Try
                     End Using
@@ -561,10 +549,8 @@ Public Class ExportExcel
                 End If
 
             Catch ex As OleDb.OleDbException
-                bFill = False
                 Throw New Exception(_cErrorConnection + Environment.NewLine)
             Catch ex As Exception
-                bFill = False
                 Throw New Exception(ex.Message)
 
             Finally

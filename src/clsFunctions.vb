@@ -16,13 +16,11 @@ Public Class clsFunctions
     Public Shared Function AskUser(ByVal Question As String) As DialogResult
 
         ' Button2 makes No the default, so pressing Enter does not confirm.
-        Dim Result As DialogResult = MessageBox.Show(Question, _
-                                                     "AddressKit", _
-                                                     MessageBoxButtons.YesNo, _
-                                                     MessageBoxIcon.Question, _
-                                                     MessageBoxDefaultButton.Button2)
-
-        AskUser = Result
+        Return MessageBox.Show(Question, _
+                               "AddressKit", _
+                               MessageBoxButtons.YesNo, _
+                               MessageBoxIcon.Question, _
+                               MessageBoxDefaultButton.Button2)
 
     End Function
 

@@ -42,7 +42,7 @@ Class clsPictureConverter
 
     Public Shared Function PictureDispToImage(ByVal picture As stdole.IPictureDisp) As System.Drawing.Image
 
-        Return CType(GetPictureFromIPicture(picture), System.Drawing.Image)
+        Return GetPictureFromIPicture(picture)
 
     End Function
 

@@ -285,13 +285,7 @@ Public Class clsSendEmail
     ''' DBNull salutation yields an empty string. Relies on _drv being the current row of Send.
     ''' </summary>
     Private Function GetBodytext(ByVal Body As String) As String
-        Dim lNewBody As String = Body
-        Dim lNotNull As String = Nothing
-        Dim blnExists As Boolean = True
-
-        lNewBody = Body.Replace(pcAnredeformel, _drv(_SalutationColumn).ToString)
-
-        Return lNewBody
+        Return Body.Replace(pcAnredeformel, _drv(_SalutationColumn).ToString)
     End Function
 
     ''' <summary>

@@ -15,7 +15,6 @@ Partial Public Class frmDatenquelleNeu
         Dim strConnect As String
         Dim sqlCommand As OleDbCommand
         Dim sqlConnection As OleDb.OleDbConnection
-        Dim result As Boolean = True
 
         strConnect = pcConnectionStringAccess & mAccessDatabase & ";"
 
@@ -37,11 +36,9 @@ Partial Public Class frmDatenquelleNeu
                     blnExists = True
                 End If
             Catch sqlexception As OleDb.OleDbException
-                result = False
                 MessageBox.Show("Fehler beim Lesen der Datenquellen: " & sqlexception.Message, _
                                 "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Catch exception As Exception
-                result = False
                 MessageBox.Show(exception.Message, _
                                 "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
@@ -51,11 +48,9 @@ Partial Public Class frmDatenquelleNeu
             End Try
 
         Catch sqlexception As OleDb.OleDbException
-            result = False
             MessageBox.Show("Fehler beim Aufbau der Verbindung zur Datenbank: " & sqlexception.Message, _
                             "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch exception As Exception
-            result = False
             MessageBox.Show(exception.Message, _
                             "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

@@ -551,7 +551,6 @@ Partial Public Class frmDatenquelleNeu
     ''' Speichert die Datenquelle in der Tabelle TSerienbrief ab.
     ''' </summary>
     Private Function SaveDatenquelle() As Boolean
-        Dim DB As DataTable
         Dim Successful As Boolean = True
 
 
@@ -604,8 +603,6 @@ Partial Public Class frmDatenquelleNeu
                         End Try
                     End Using
                 End If
-
-                DB = Nothing
 
             Catch exp As OleDb.OleDbException
                 Successful = False

@@ -234,24 +234,18 @@ Partial Public Class frmDatenquelleNeu
             If .tboDatenquelleName.Text.Length = 0 Then
                 ok = False
                 .tboDatenquelleName.Focus()
-                Dim typ As MessageBoxButtons = MessageBoxButtons.OK
-                Dim icon As MessageBoxIcon = MessageBoxIcon.Information
-                MessageBox.Show("Geben Sie bitte zunächst den Namen der neuen Datenquelle an.", "AddressKit", typ, icon)
+                MessageBox.Show("Geben Sie bitte zunächst den Namen der neuen Datenquelle an.", "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Information)
             ElseIf .tboAnredeWeiblich.TextLength = 0 Or _
                     .tboAnredeMaennlich.TextLength = 0 Then
                 ok = False
                 .tboAnredeWeiblich.Focus()
-                Dim typ As MessageBoxButtons = MessageBoxButtons.OK
-                Dim icon As MessageBoxIcon = MessageBoxIcon.Information
-                MessageBox.Show("Geben Sie bitte zunächst alle Anredeformen an.", "AddressKit", typ, icon)
+                MessageBox.Show("Geben Sie bitte zunächst alle Anredeformen an.", "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Information)
             ElseIf .tboGrussformelWeiblich.TextLength = 0 Or _
                        .tboGrussformelMaennlich.TextLength = 0 Or _
                        .tboGrussformelNeutral.TextLength = 0 Then
                 ok = False
                 .tboGrussformelWeiblich.Focus()
-                Dim typ As MessageBoxButtons = MessageBoxButtons.OK
-                Dim icon As MessageBoxIcon = MessageBoxIcon.Information
-                MessageBox.Show("Geben Sie bitte zunächst alle Grußformeln an.", "AddressKit", typ, icon)
+                MessageBox.Show("Geben Sie bitte zunächst alle Grußformeln an.", "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End With
         'Name der Datenquelle darf noch nicht existieren

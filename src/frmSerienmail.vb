@@ -669,7 +669,6 @@ Public Class frmSerienmail
         Dim _result As Boolean = True
         Dim _da As OleDb.OleDbDataAdapter
         Dim _connectionstring As String = pcConnectionStringAccess & _AccessDatabase & ";"
-        Dim _sqlString As String
         Dim _reader As OleDb.OleDbDataReader
         Dim _columnnames() As String = {"Firma", "Kontaktperson", "Person", "Ort", "ADROrt", _cEmailColumn, _cColumnNameSalutation, _cColumnVersenden}
         Dim _found As Boolean = False
@@ -1250,7 +1249,6 @@ Public Class frmSerienmail
     Private Function GetMessageTextForNewMail() As String
 
         Dim _result As System.Text.StringBuilder
-        Dim _datasource As String
 
         _result = New System.Text.StringBuilder
         _result.Append("Betreff: " & _Mail.Subject.ToString)
@@ -1272,10 +1270,7 @@ Public Class frmSerienmail
 
         _result.AppendLine("AddressKit-Datenbank: " & _AccessDatabase)
 
-        ' Me names the field, which the local variable of the same name hides.
-        _datasource = Me._Datasource
-
-        _result.AppendLine("Datenquelle: " & _datasource)
+        _result.AppendLine("Datenquelle: " & _Datasource)
         _result.AppendLine()
 
         _result.AppendLine(_cStartVersand & _StartTime.ToString)
@@ -1397,13 +1392,10 @@ Public Class frmSerienmail
 
     Private Sub frmSerienmail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim _title As String
-
         Try
 
-            _title = "AddressKit"
             With Me
-                .Text = _title
+                .Text = "AddressKit"
             End With
 
             FillComboboxSelection()
@@ -1668,12 +1660,9 @@ Public Class frmSerienmail
 
     Private Sub btnExport_Click(sender As System.Object, e As System.EventArgs) Handles btnExport.Click
 
-        Dim _serienbriefID As Integer
-
         With lboDatasources
 
             If .SelectedIndex >= 0 Then
-                _serienbriefID = CInt(.SelectedValue)
                 ExportExcel()
             End If
 

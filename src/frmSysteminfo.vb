@@ -23,7 +23,7 @@ Public Class frmSysteminfo
 
             With Me
                 .tboMachineName.Text = mMachineName
-                .tboIPAdresse.Text = Me.GetIPAddress.ToString
+                .tboIPAdresse.Text = Me.GetIPAddress
                 .tboScreenResolution.Text = Me.GetScreenResolution
                 .tboMacAddress.Text = clsFunctions.GetFirstMacAddress()
                 .tboProcessorID.Text = clsFunctions.GetFirstProcessorID()
