@@ -12,13 +12,13 @@ Partial Public Class frmDatenquelleNeu
         Dim strSel As New StringBuilder
         Dim strNon_Adressen As New StringBuilder
         Dim strWhere As String
-        Dim GrpFirmaPerson As String
-        Dim KandidatenAusschliessen As Boolean
-        Dim strKontaktpersonNachname As String
+        Dim strOrderPart As String
+        Dim IsOderVerknuepfung As Boolean
+        Dim strGrussformelNeutral As String
 
         strWhere = ""
-        KandidatenAusschliessen = False
-        strKontaktpersonNachname = ""
+        IsOderVerknuepfung = False
+        strGrussformelNeutral = ""
 
 
         ' The constant columns Typ and Mailingart mark every row with the kind of data source.
@@ -76,17 +76,17 @@ Partial Public Class frmDatenquelleNeu
             ' A trailing comma is cut off so that a name can still follow in the query. For
             ' example, "Liebe Frau," becomes "Liebe Frau".
             If tboGrussformelNeutral.Text.EndsWith(",") Then
-                strKontaktpersonNachname = tboGrussformelNeutral.Text.Remove(tboGrussformelNeutral.Text.Length - 1)
+                strGrussformelNeutral = tboGrussformelNeutral.Text.Remove(tboGrussformelNeutral.Text.Length - 1)
             Else
-                strKontaktpersonNachname = tboGrussformelNeutral.Text
+                strGrussformelNeutral = tboGrussformelNeutral.Text
             End If
         Else
-            strKontaktpersonNachname = "Sehr geehrte Damen und Herren"
+            strGrussformelNeutral = "Sehr geehrte Damen und Herren"
         End If
         ' The greeting starts with a nested IIF: the neutral text when there is no last name,
         ' otherwise the female or male text. The outer IIF stays open for the name suffix chosen
         ' below.
-        strSel.Append("IIF(IsNull(KPNachname),'" & strKontaktpersonNachname.Replace("'", "''") & "', IIF(LCASE(KPGeschlecht)='w', '")
+        strSel.Append("IIF(IsNull(KPNachname),'" & strGrussformelNeutral.Replace("'", "''") & "', IIF(LCASE(KPGeschlecht)='w', '")
 
         If tboGrussformelWeiblich.TextLength > 0 Then
             If tboGrussformelWeiblich.Text.EndsWith(",") Then
@@ -319,28 +319,28 @@ Partial Public Class frmDatenquelleNeu
         ' therefore stay before the person call.
         If lboAdressenkategorien.SelectedItems.Count > 0 AndAlso lboPersonenkategorien.SelectedItems.Count > 0 AndAlso _
         rbtVerknuepfungOder.Checked Then
-            KandidatenAusschliessen = True
+            IsOderVerknuepfung = True
         End If
 
         If lboAdressenkategorien.SelectedItems.Count > 0 Then
-            strWhere = GetWhereAdressenkategorien(KandidatenAusschliessen)
+            strWhere = GetWhereAdressenkategorien(IsOderVerknuepfung)
             strSel.Append(strWhere)
             strNon_Adressen.Append(strWhere)
         End If
 
         If lboPersonenkategorien.SelectedItems.Count > 0 Then
-            strWhere = GetWherePersonenkategorien(KandidatenAusschliessen)
+            strWhere = GetWherePersonenkategorien(IsOderVerknuepfung)
             strSel.Append(strWhere)
             strNon_Adressen.Append(strWhere)
         End If
 
 
         ' The same ORDER BY ends both queries. It is empty when no sort option matches.
-        GrpFirmaPerson = GetOrderByString()
+        strOrderPart = GetOrderByString()
 
 
-        strSel.Append(GrpFirmaPerson)
-        strNon_Adressen.Append(GrpFirmaPerson)
+        strSel.Append(strOrderPart)
+        strNon_Adressen.Append(strOrderPart)
 
         mSQL = strSel.ToString()
         mSQLAusschluss = strNon_Adressen.ToString()

@@ -14,7 +14,7 @@ Partial Public Class frmDatenquelleNeu
         Dim strSqlString As New StringBuilder
         Dim strSqlStringAusschluss As New StringBuilder
         Dim strWherePart As String
-        Dim strPortionExcluder As String = ""
+        Dim strWhereAusschluss As String = ""
 
         ' Teil 1: Der SELECT-Teil...
         strSqlString.Append("SELECT DISTINCTROW 'FI' AS Typ, ")
@@ -69,7 +69,7 @@ Partial Public Class frmDatenquelleNeu
 
         ' Als Ausschlussbedingung aus beiden anderen Teilen
         ' muss dieser Teil parallel zum "oder" aufgebaut werden...
-        strPortionExcluder = "WHERE ADRFirma1 IS NOT NULL AND (ADRSperre=TRUE"
+        strWhereAusschluss = "WHERE ADRFirma1 IS NOT NULL AND (ADRSperre=TRUE"
 
         ' The exclusion WHERE starts with blocked companies. Each case adds with OR the missing
         ' field that the main query demands with AND, so the two lists mirror each other.
@@ -77,38 +77,38 @@ Partial Public Class frmDatenquelleNeu
             Case mcSerienbrief
                 If tboOrt.TextLength = 0 Then
                     strSqlString.Append("AND ADROrt IS NOT NULL ")
-                    strPortionExcluder += " OR ADROrt IS NULL"
+                    strWhereAusschluss += " OR ADROrt IS NULL"
                 End If
                 ' The postcode is demanded only when both bounds are empty; the PO box postcode is
                 ' checked when set, else the street postcode.
                 If tboVonPLZ.TextLength = 0 AndAlso tboBisPLZ.TextLength = 0 Then
                     strSqlString.Append("AND  IIf(IsNull([ADRPLZPostfach]),[ADrPlzStraße],[AdrPlzPostfach])  IS NOT NULL ")
-                    strPortionExcluder += " OR  IIf(IsNull([ADRPLZPostfach]),[ADrPlzStraße],[AdrPlzPostfach])  IS NULL)"
+                    strWhereAusschluss += " OR  IIf(IsNull([ADRPLZPostfach]),[ADrPlzStraße],[AdrPlzPostfach])  IS NULL)"
                 End If
             Case mcSerienfax
                 strSqlString.Append("AND  IIf(IsNull([AdrTelefax]),Null,Trim([AdrVorwahl] & ' ' & [AdrTelefax]))  IS NOT NULL ")
-                strPortionExcluder += " OR  IIf(IsNull([AdrTelefax]),Null,Trim([AdrVorwahl] & ' ' & [AdrTelefax]))  IS  NULL)"
+                strWhereAusschluss += " OR  IIf(IsNull([AdrTelefax]),Null,Trim([AdrVorwahl] & ' ' & [AdrTelefax]))  IS  NULL)"
             Case mcSerienemail
                 If mAdressenart = mcPrivat Then
                     strSqlString.Append("AND KPPrivatEMail IS NOT NULL ")
-                    strPortionExcluder += " OR KPPrivatEMail IS NULL)"
+                    strWhereAusschluss += " OR KPPrivatEMail IS NULL)"
                 Else
                     strSqlString.Append("AND ADREMail IS NOT NULL ")
-                    strPortionExcluder += " OR ADREMail IS NULL)"
+                    strWhereAusschluss += " OR ADREMail IS NULL)"
                 End If
         End Select
 
         ' Every mailing branch that adds a condition closes the bracket opened after
         ' ADRSperre=TRUE, except a letter with a postcode bound but no town. This closes the group
         ' in that case, and also when no condition was added at all.
-        If strPortionExcluder.Length > 0 AndAlso Not strPortionExcluder.EndsWith(")") Then
+        If strWhereAusschluss.Length > 0 AndAlso Not strWhereAusschluss.EndsWith(")") Then
 
             ' Die Portion Ausschluss noch ein wenig "schließen"
-            strPortionExcluder += ") "
+            strWhereAusschluss += ") "
         End If
 
         ' Diese Teil dient als Eintrag in den Verwaltungsdatensatz für den Benutzer
-        strSqlStringAusschluss.Append(strPortionExcluder)
+        strSqlStringAusschluss.Append(strWhereAusschluss)
 
         ' Hier sind einige "und-Verknüpfungen" einzubauen:
         If lboLaender.SelectedItems.Count > 0 Then
@@ -165,8 +165,7 @@ Partial Public Class frmDatenquelleNeu
         Dim strSqlString As New StringBuilder
         Dim strSqlStringAusschluss As New StringBuilder
         Dim strWherePart As String
-        Dim blnIsAnd As Boolean = False
-        Dim strPortionExcluder As String = ""
+        Dim IsOderVerknuepfung As Boolean = False
 
         strSqlString.Append("SELECT DISTINCTROW 'PR' AS Typ, ")
         strSqlString.Append("'" & mMailingart & "' AS Mailingart, ")
@@ -349,24 +348,24 @@ Partial Public Class frmDatenquelleNeu
         End If
 
         ' Personenkategorien werden needeed, wobei die Zuweisungstabelle zu der Personenkategorie
-        ' oder Adresskategorie oder auch beide mit dem Parameter 'blnIsAnd = True' 'angeschlossen' werden
+        ' oder Adresskategorie oder auch beide mit dem Parameter 'IsOderVerknuepfung = True' 'angeschlossen' werden
         ' müssen.
         If lboAdressenkategorien.SelectedItems.Count > 0 AndAlso lboPersonenkategorien.SelectedItems.Count > 0 _
          AndAlso rbtVerknuepfungOder.Checked Then
-            blnIsAnd = True
+            IsOderVerknuepfung = True
         End If
 
         ' Unlike the company query, here the address category part also goes into the exclusion
         ' query.
         If lboAdressenkategorien.SelectedItems.Count > 0 Then
-            strWherePart = GetWhereAdressenkategorien(blnIsAnd)
+            strWherePart = GetWhereAdressenkategorien(IsOderVerknuepfung)
             strSqlString.Append(strWherePart)
             strSqlStringAusschluss.Append(strWherePart)
 
         End If
 
         If lboPersonenkategorien.SelectedItems.Count > 0 Then
-            strWherePart = GetWherePersonenkategorien(blnIsAnd)
+            strWherePart = GetWherePersonenkategorien(IsOderVerknuepfung)
             strSqlString.Append(strWherePart)
             strSqlStringAusschluss.Append(strWherePart)
         End If
