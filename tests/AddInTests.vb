@@ -2,7 +2,7 @@ Imports Outlook = Microsoft.Office.Interop.Outlook
 
 ''' <summary>
 ''' The start: the add-in's bar on a compose window, and the forms of its Datenbank, Info and
-''' Systeminfo commands (J6, J7, J8).
+''' Systeminfo commands.
 ''' </summary>
 Public Class AddInTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J2: frmDatenquelleNeu builds the Access SQL of a selection and of its excluded recipients and
+''' frmDatenquelleNeu builds the Access SQL of a selection and of its excluded recipients and
 ''' stores both in TSerienbrief; clsDatasource runs the stored selection.
 ''' </summary>
 Public Class DatenquelleNeuTests

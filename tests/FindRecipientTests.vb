@@ -1,7 +1,7 @@
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
 ''' <summary>
-''' J5: Empfänger suchen finds recipients in the database chosen with frmDatenbank and adds them
+''' Empfänger suchen finds recipients in the database chosen with frmDatenbank and adds them
 ''' to the mail.
 ''' </summary>
 Public Class FindRecipientTests

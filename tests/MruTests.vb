@@ -1,5 +1,5 @@
 ''' <summary>
-''' The recently-used database list of the Serien-E-Mail wizard (J1, page 1).
+''' The recently-used database list of the Serien-E-Mail wizard (page 1).
 ''' </summary>
 Public Class MruTests
 

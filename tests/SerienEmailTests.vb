@@ -1,7 +1,7 @@
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
 ''' <summary>
-''' J1 to J4: the Serien-E-Mail wizard, started from the compose window's AddressKit bar.
+''' The Serien-E-Mail wizard, started from the compose window's AddressKit bar.
 ''' </summary>
 Public Class SerienEmailTests
 
@@ -204,7 +204,7 @@ Public Class SerienEmailTests
                    f.btnNewDatasource.PerformClick()
                End Sub,
                Sub(w)
-                   ' J2 with the name of an existing source, which is offered for replacement.
+                   ' A new source with the name of an existing one, which is offered for replacement.
                    Dim wizard = CType(w, frmDatenquelleNeu)
                    wizard.rbtPersoenlich.Checked = True
                    wizard.tboGrussformelMaennlich.Text = "Lieber Herr"
@@ -227,14 +227,14 @@ Public Class SerienEmailTests
                                         End Sub)
                End Sub,
                Sub(w)
-                   ' J3: included and excluded recipients.
+                   ' Included and excluded recipients.
                    Dim info = CType(w, frmInfoDatasource)
                    Assert.Equal({"6", "4"}, {info.tboCountRecords.Text, info.tboCountRecordsExclusion.Text})
                    info.btnOK.PerformClick()
                    After(w, wizardForm, Sub(f) f.btnExport.PerformClick())
                End Sub,
                Sub(w)
-                   ' J4: both lists go to Excel.
+                   ' Both lists go to Excel.
                    Dim ausgabe = CType(w, frmAusgabe)
                    Assert.Equal({"6", "4"}, {ausgabe.tboCountRecords.Text, ausgabe.tboCountRecordsExclusion.Text})
                    ausgabe.btnExport.PerformClick()
