@@ -191,7 +191,7 @@ Module AddressKit
     ''' existing file. It also overwrites mAccessDatabase.
     ''' </summary>
     Private Function IsRegistryOK() As Boolean
-        Dim mFileInfo As FileInfo
+        Dim fiDatabase As FileInfo
 
         IsRegistryOK = True
         mFehlermeldung = ""
@@ -200,9 +200,9 @@ Module AddressKit
             mAccessDatabase = GetRegistryValue(mcKeyDatenbank)
             If mAccessDatabase.Length > 0 Then
                 ' Prüfen, ob die Access-Datenbank existiert.
-                mFileInfo = New FileInfo(mAccessDatabase)
-                If Not mFileInfo.Exists Then
-                    mFileInfo = Nothing
+                fiDatabase = New FileInfo(mAccessDatabase)
+                If Not fiDatabase.Exists Then
+                    fiDatabase = Nothing
                     IsRegistryOK = False
                     mFehlermeldung = "Die AddressKit-Datenbankdatei " & mAccessDatabase & " existiert nicht."
                 End If
@@ -219,7 +219,7 @@ Module AddressKit
     Private Function CheckXmlFile() As Boolean
         Dim retResult As Boolean = True
         Dim strDatenbanktyp As String = ""
-        Dim mFileInfo As FileInfo
+        Dim fiDatabase As FileInfo
 
         mFehlermeldung = ""
         ' The reader is created before the Try, so a missing or unreadable mXmlDatei throws to the
@@ -246,12 +246,12 @@ Module AddressKit
                                 xmlReader.MoveToElement()
                                 mAccessDatabase = xmlReader.ReadElementString
                                 ' Prüfen, ob die Access-Datenbank existiert.
-                                mFileInfo = New FileInfo(mAccessDatabase)
-                                If Not mFileInfo.Exists Then
+                                fiDatabase = New FileInfo(mAccessDatabase)
+                                If Not fiDatabase.Exists Then
                                     retResult = False
                                     mFehlermeldung = "Die Access-Datenbank " & mAccessDatabase & " existiert nicht."
                                 End If
-                                mFileInfo = Nothing
+                                fiDatabase = Nothing
                             Else
                                 retResult = False
                                 mFehlermeldung = "In der Konfigurationsdatei fehlt der Eintrag für die Access-Datenbank."
@@ -266,8 +266,8 @@ Module AddressKit
                                     mAccessDatabaseKunde = xmlReader.ReadElementString.Trim
                                     If Not String.IsNullOrEmpty(mAccessDatabaseKunde) Then
                                         ' Prüfen, ob die Access-Datenbank existiert.
-                                        mFileInfo = New FileInfo(mAccessDatabaseKunde)
-                                        If Not mFileInfo.Exists Then
+                                        fiDatabase = New FileInfo(mAccessDatabaseKunde)
+                                        If Not fiDatabase.Exists Then
                                             retResult = False
                                             ' Messages are joined with line breaks, so several
                                             ' missing entries are reported together in one text.
@@ -276,7 +276,7 @@ Module AddressKit
                                             End If
                                             mFehlermeldung = mFehlermeldung & "Die Access-Datenbank " & mAccessDatabaseKunde & " existiert nicht."
                                         End If
-                                        mFileInfo = Nothing
+                                        fiDatabase = Nothing
                                     End If
                                 End If
                             Else

@@ -1297,16 +1297,16 @@ Public Class frmSerienmail
     ''' <summary>Versand der E-Mail erstellen und senden.</summary>
     Public Sub CreateNewEmail()
 
-        Dim _send As clsNewMail
+        Dim _newMail As clsNewMail
 
         Try
 
-            _send = New clsNewMail
-            _send.Email = AddressKit.GetEmailAddress()
-            _send.Subject = _cVersand
-            _send.BodyText = GetMessageTextForNewMail()
+            _newMail = New clsNewMail
+            _newMail.Email = AddressKit.GetEmailAddress()
+            _newMail.Subject = _cVersand
+            _newMail.BodyText = GetMessageTextForNewMail()
 
-            _send.CreateNewMail(False)
+            _newMail.CreateNewMail(False)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "AddressKit", MessageBoxButtons.OK, MessageBoxIcon.Error)
